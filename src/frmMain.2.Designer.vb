@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DockContainerItem1 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents imgTHWObject As System.Windows.Forms.ImageList
+    Friend WithEvents cmsRegister As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuRootRegisterNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComboItem1 As DevComponents.Editors.ComboItem
+    Friend WithEvents ComboItem2 As DevComponents.Editors.ComboItem
+    Friend WithEvents ComboItem3 As DevComponents.Editors.ComboItem
+    Friend WithEvents ComboItem4 As DevComponents.Editors.ComboItem
+    Friend WithEvents ComboItem5 As DevComponents.Editors.ComboItem
+    Friend WithEvents mnuServerGetCards As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsLv As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ClearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardGetCardStruct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuChannelSetLedState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents REDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GREENToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OFFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTHWServerReConnect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardFPGALoopback As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardWatchdogTimerstate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardDownload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FPGAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirmwareToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardE1LoopBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardE1LoopBackNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardE1LoopBackLocal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardE1LoopBackRemote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChannelE1ChannelLoopBack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChannelOnlineplay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardDetach As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardRealighn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardResetMSP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardResetE1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCardReadWriteMode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WriteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReadWriteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NoneToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChannelE1LoopBackLocal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChannelE1LoopBackRemote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChannelE1LoopBackNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents imgTHWObjectState As System.Windows.Forms.ImageList
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnCardInfo As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnCardTMS As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnCardFirmWare As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents BalloonTip1 As DevComponents.DotNetBar.BalloonTip
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents pnlCard As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents gbCardIOMode As System.Windows.Forms.GroupBox
+    Friend WithEvents mnuServerSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProgressBarX1 As DevComponents.DotNetBar.Controls.ProgressBarX
+    Friend WithEvents cmsEvt As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuEvtClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DockContainerItem2 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents DCITHWLog As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnSendTHW As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents mnuCardAllDataSignal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardAllDataDC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCardSep3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuServerCommandList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chkCardAddState As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents mnuCardViewHDLC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSaveTHW As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnClearTHW As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnPauseTHW As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmdTHWCommands As DevComponents.DotNetBar.Controls.ComboBoxEx
+    Friend WithEvents btnSaveCardData As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents cmbi0 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi10 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi50 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi30 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi80 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi90 As DevComponents.Editors.ComboItem
+    Friend WithEvents cmbi100 As DevComponents.Editors.ComboItem
+    Friend WithEvents TextBoxItem1 As DevComponents.DotNetBar.TextBoxItem
+    Friend WithEvents mnuTHWServerStart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ClearUnSavedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tcLogs As System.Windows.Forms.TabControl
+    Friend WithEvents mnuCardRefresh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetting As ToolStripMenuItem
+    Friend WithEvents DockContainerItem11 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents pnlChannel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnVoxSensivity As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btn10 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btn50 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btn100 As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents txtVoxSensivity As DevComponents.DotNetBar.TextBoxItem
+    Friend WithEvents btnSaveMode As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents chkDefHox As DevComponents.DotNetBar.CheckBoxItem
+    Friend WithEvents chkHook As DevComponents.DotNetBar.CheckBoxItem
+End Class

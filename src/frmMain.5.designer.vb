@@ -1,0 +1,50 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ckHox As DevComponents.DotNetBar.CheckBoxItem
+    Friend WithEvents chkConditional As DevComponents.DotNetBar.CheckBoxItem
+    Friend WithEvents chkNone As DevComponents.DotNetBar.CheckBoxItem
+    Friend WithEvents btnChannelSaveDC As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents gbChannelSendmode As System.Windows.Forms.GroupBox
+    Friend WithEvents btnChannelAssignFile As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelChangeFile As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents txtFilePath As System.Windows.Forms.TextBox
+    Friend WithEvents rbChannelFileForEver As System.Windows.Forms.RadioButton
+    Friend WithEvents rbChannelFileOnce As System.Windows.Forms.RadioButton
+    Friend WithEvents rbChannelInc As System.Windows.Forms.RadioButton
+    Friend WithEvents rbChannelSlience As System.Windows.Forms.RadioButton
+    Friend WithEvents btnChannelChangeLedState As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelLEDREAD As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDGREEN As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDOFF As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDFASTGREENBLINK As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDFASTREDBLINK As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDSLOWGREENBLINK As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelLEDSLOWREDBLINK As DevComponents.DotNetBar.ButtonItem
+    Friend WithEvents btnChannelSaveState As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelShowDC As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelShowSignal As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelTestHW As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnChannelOnlinePlay As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents chkDisWatcher As DevComponents.DotNetBar.Controls.CheckBoxX
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents btnUserDTMF As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents txtUserDTMF As System.Windows.Forms.TextBox
+    Friend WithEvents DockContainerItem10 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblTHWState As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Tv As System.Windows.Forms.TreeView
+    Friend WithEvents lblPoint As System.Windows.Forms.Label
+    Friend WithEvents pbTV As DevComponents.DotNetBar.Controls.ProgressBarX
+    Friend WithEvents DockContainerItem5 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents PanelDockContainer4 As DevComponents.DotNetBar.PanelDockContainer
+    Friend WithEvents DockContainerItem4 As DevComponents.DotNetBar.DockContainerItem
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tbChannel As System.Windows.Forms.TabPage
+    Friend WithEvents tbCard As System.Windows.Forms.TabPage
+    Friend WithEvents tbOnlinePlay As System.Windows.Forms.TabPage
+    Friend WithEvents sldFreq As DevComponents.DotNetBar.Controls.Slider
+    Friend WithEvents tb As System.Windows.Forms.TrackBar
+End Class
