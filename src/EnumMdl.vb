@@ -9,6 +9,15 @@ Public Module EnumMdl
     ''' </summary>
     Public g_main As frmMain
 
+    ''' <summary>
+    ''' Separators of the fields in the service's replies.
+    ''' </summary>
+    Public Class DpCommand
+        Public Const COLON As Char = ":"c
+        Public Const VerticalLine As Char = "|"c
+        Public Const MINUS As Char = "-"c
+    End Class
+
     Public Enum TMsgType
         Comment
         [Event]

@@ -48,6 +48,7 @@ Public Class clsChannelClient
     Private m_g As Drawing.Graphics = Nothing
 
     Public m_bShowDC As Boolean = False
+    Public unrecd As Boolean = False
     Private m_gDC As Graphics = Nothing
 
     Public m_pureChannels As New clsChannelClientsMgr

@@ -813,6 +813,8 @@ Retry:
                 Return TEventType.HOOKLEVELCHANGED
             Case "DOWNLOADTMS"
                 Return TEventType.DOWNLOADDTMS
+            Case "DOWNLOADFPGA"
+                Return TEventType.DOWNLOADDFPGA
             Case "LEDSTATECHANGED"
                 Return TEventType.LEDCHANGED
             Case "CARDDETACHED"

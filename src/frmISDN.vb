@@ -15,7 +15,7 @@ Public Class frmISDN
             ' The client is built only on the first call; later calls keep its first port and
             ' server and change only m_nPort.
             If m_chs Is Nothing Then
-                m_chs = New clsChannelClient(nPort, lg, sServer)
+                m_chs = New clsChannelClient(nPort, lg, sServer, False, "", "", 0)
             Else
                 m_chs(False, 1) = False
             End If

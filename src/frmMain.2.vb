@@ -239,7 +239,7 @@ Partial Public Class frmMain
         Dim count As Integer = 0
         count = 0
         ' The card key is the node text without spaces and "Card", e.g. "Card 3" becomes "3".
-        Dim info As String = m_THWConnection.Item(sCard.Replace(" ", "").Replace("Card", ""))
+        Dim info As String = m_THWConnection.CardInfo(sCard.Replace(" ", "").Replace("Card", ""))
         card.Tag = info
         ' The info must have at least nine lines. The ninth holds the channel count between its
         ' first and second colon, e.g. "x:30" gives 30. CR is dropped so CRLF and LF text split

@@ -40,7 +40,7 @@ Partial Class frmMain
     Friend WithEvents DockContainerItem5 As DevComponents.DotNetBar.DockContainerItem
     Friend WithEvents PanelDockContainer4 As DevComponents.DotNetBar.PanelDockContainer
     Friend WithEvents DockContainerItem4 As DevComponents.DotNetBar.DockContainerItem
-    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListView
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tbChannel As System.Windows.Forms.TabPage
     Friend WithEvents tbCard As System.Windows.Forms.TabPage

@@ -208,7 +208,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub mnuCardE1LoopBackNone_Click(sender As System.Object, e As System.EventArgs) Handles mnuCardE1LoopBackNone.Click, mnuCardE1LoopBackLocal.Click, mnuCardE1LoopBackRemote.Click, DIGITALToolStripMenuItem.Click, METALICToolStripMenuItem.Click, PAYLOADToolStripMenuItem.Click
+    Private Sub mnuCardE1LoopBackNone_Click(sender As System.Object, e As System.EventArgs) Handles mnuCardE1LoopBackNone.Click, mnuCardE1LoopBackLocal.Click, mnuCardE1LoopBackRemote.Click, DIGITALToolStripMenuItem.Click, METALICToolStripMenuItem.Click, PAYLOADToolStripMenuItem.Click, STBUSToolStripMenuItem.Click
         If Not Tv.SelectedNode Is Nothing Then
             Dim sendermnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             Try
@@ -268,7 +268,7 @@ Partial Public Class frmMain
 
 #End Region
 
-    Private Sub sldFreq_ValueChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub sldFreq_ValueChanged(sender As System.Object, e As System.EventArgs) Handles sldFreq.ValueChanged
         Try
             ' Sets the playback rate in hertz. If nothing is playing, the failure is swallowed.
             m_play.m_Player.playbackBuffer.Frequency = sldFreq.Value
@@ -278,7 +278,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub tb_Scroll(sender As System.Object, e As System.EventArgs)
+    Private Sub tb_Scroll(sender As System.Object, e As System.EventArgs) Handles tb.Scroll
         Try
 
 
@@ -289,6 +289,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuChannelOnlineplay_Click(sender As System.Object, e As System.EventArgs) Handles mnuChannelOnlineplay.Click
+        btnChannelOnlinePlay_Click(sender, e)
     End Sub
 
     Private Sub TimerOnlineplay_Tick(sender As System.Object, e As System.EventArgs) Handles TimerOnlineplay.Tick
@@ -543,7 +544,7 @@ Partial Public Class frmMain
     ''' in the ports example). Integer.Parse throws on a non-numeric channel.
     ''' </summary>
     Private Function GetDataChannelport(ByVal sServer As String, ByVal sCard As String, ByVal sChannel As String) As String
-        Dim stagstruct As String = m_THWConnection.Item(sCard)
+        Dim stagstruct As String = m_THWConnection.CardInfo(sCard)
         Dim fields() As String = stagstruct.Replace(Chr(10), "").Split(Chr(13))
         Dim fieldsChannel() As String
         Dim nPort As Integer = 0
@@ -567,7 +568,7 @@ Partial Public Class frmMain
     ''' "10" or "12". A short row throws out of this function.
     ''' </summary>
     Private Function GetSpesianchannelPort(ByVal sServer As String, ByVal sCard As String, ByVal bZeroChannel As Boolean, ByVal bE2 As Boolean) As String
-        Dim stagstruct As String = m_THWConnection.Item(sCard)
+        Dim stagstruct As String = m_THWConnection.CardInfo(sCard)
         Dim fields() As String = stagstruct.Replace(Chr(10), "").Split(Chr(13))
         Dim fieldsChannel() As String
 

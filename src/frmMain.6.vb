@@ -277,7 +277,7 @@ Partial Public Class frmMain
                                 tbChannel.Text = "Card " & GetCard() & " " & Tv.SelectedNode.Text
                                 tbChannel.Tag = Tv.SelectedNode
                                 btnChannelShowSignal.Checked = Tv.SelectedNode.Checked
-                                If chinfo.m_type = enmChannelType.Channel Then
+                                If chinfo.m_type = enmChannelType.ChannelData Then
                                     RefrehChannelTab(chinfo)
 
                                     gbChannelSendmode.Enabled = True

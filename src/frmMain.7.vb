@@ -77,7 +77,7 @@ Partial Public Class frmMain
                                             e As EventArgs) Handles btnChannelShowSignal.Click
         Dim selNode As TreeNode = CType(tbChannel.Tag, TreeNode)
         Dim Cinfo As clsChannelInfo = CType(selNode.Tag, clsChannelInfo)
-        If (Cinfo.m_type = enmChannelType.Channel0Sp0) Then
+        If (Cinfo.m_type = enmChannelType.ChannelData) Then
             ShowDataChannelSignal(selNode, False, Not btnChannelShowSignal.Checked, True, False, True)
         ElseIf (Cinfo.m_type = enmChannelType.Channel0Sp16) OrElse (Cinfo.m_type = enmChannelType.Channel1Sp16) Then
             ShowSp16Signal(selNode, False, Not btnChannelShowSignal.Checked, False, "")
@@ -314,7 +314,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Online play works only for Channel0Sp0 channels. One clsOnlinePlay is shared by all channels
+    ''' Online play works only for data channels. One clsOnlinePlay is shared by all channels
     ''' and has its port reassigned each time. StopPlay always runs first, so at most one stream
     ''' plays.
     ''' </summary>
@@ -323,7 +323,7 @@ Partial Public Class frmMain
         Try
             Dim selNode As TreeNode = CType(tbChannel.Tag, TreeNode)
             Dim Cinfo As clsChannelInfo = CType(selNode.Tag, clsChannelInfo)
-            If (Cinfo.m_type <> enmChannelType.Channel0Sp0) Then
+            If (Cinfo.m_type <> enmChannelType.ChannelData) Then
                 Exit Sub
             End If
             If btnChannelOnlinePlay.Checked Then
@@ -416,7 +416,7 @@ Partial Public Class frmMain
         Try
             For i As Integer = 0 To cardnode.Nodes.Count - 1
                 If i > 20 Then Exit For
-                If CType(cardnode.Nodes.Item(i).Tag, clsChannelInfo).m_type = enmChannelType.Channel0Sp0 Then
+                If CType(cardnode.Nodes.Item(i).Tag, clsChannelInfo).m_type = enmChannelType.ChannelData Then
                     ShowDC(True, cardnode.Nodes.Item(i))
                 End If
             Next
@@ -433,7 +433,7 @@ Partial Public Class frmMain
         Try
             For i As Integer = 0 To cardnode.Nodes.Count - 1
                 If i > 20 Then Exit For
-                If CType(cardnode.Nodes.Item(i).Tag, clsChannelInfo).m_type = enmChannelType.Channel0Sp0 Then
+                If CType(cardnode.Nodes.Item(i).Tag, clsChannelInfo).m_type = enmChannelType.ChannelData Then
                     ShowDataChannelSignal2(cardnode.Nodes.Item(i), True, True, False, False, i = 0)
                 End If
             Next
@@ -455,12 +455,12 @@ Partial Public Class frmMain
     Private Sub chkCardAddState_CheckedChanging(sender As Object,
                                                 e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles chkCardAddState.CheckedChanging
         If e.EventSource = DevComponents.DotNetBar.eEventSource.Code Then Exit Sub
-        If chkCardWatchDogTimer.Checked = True Then
+        If chkCardAddState.Checked = True Then
             m_THWConnection.SendCommand("ADDSTATE(" + tbCard.Tag + ",FALSE)!")
-            chkCardWatchDogTimer.Checked = False
+            chkCardAddState.Checked = False
         Else
             m_THWConnection.SendCommand("ADDSTATE(" + tbCard.Tag + ",TRUE)!")
-            chkCardWatchDogTimer.Checked = True
+            chkCardAddState.Checked = True
         End If
         e.Cancel = True
     End Sub

@@ -213,6 +213,12 @@ Partial Public Class frmMain
     Private Sub Tv_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles Tv.AfterCheck
     End Sub
 
+    Private Sub mnuSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetting.Click
+        Dim frm As New frmRecorderSetting
+        frm.btnRefresh_Click(Me, Nothing)
+        frm.Show()
+    End Sub
+
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Try
             Me.pnlGeneralSetting.Enabled = False

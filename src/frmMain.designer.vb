@@ -31,7 +31,7 @@ Partial Class frmMain
         Me.ComboItem3 = New DevComponents.Editors.ComboItem()
         Me.ComboItem4 = New DevComponents.Editors.ComboItem()
         Me.ComboItem5 = New DevComponents.Editors.ComboItem()
-        Me.ListBox1 = New System.Windows.Forms.ListBox()
+        Me.ListBox1 = New System.Windows.Forms.ListView()
         Me.tcLogs = New System.Windows.Forms.TabControl()
         Me.DCITHWLog = New DevComponents.DotNetBar.DockContainerItem()
         Me.pnlChannel = New System.Windows.Forms.TableLayoutPanel()
@@ -469,7 +469,10 @@ Partial Class frmMain
         'ListBox1
         '
         Me.ListBox1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ListBox1.FormattingEnabled = True
+        Me.ListBox1.Columns.Add("", 6000)
+        Me.ListBox1.ContextMenuStrip = Me.cmsLv
+        Me.ListBox1.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
+        Me.ListBox1.View = System.Windows.Forms.View.Details
         Me.ListBox1.Location = New System.Drawing.Point(3, 3)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Size = New System.Drawing.Size(517, 55)

@@ -37,7 +37,7 @@ Public Class frmRecorderSetting
                 End If
             End If
             If Me.picMaxRecordTime.Image IsNot Nothing Then
-                Rslt = g_main.m_THWConnection.MaxRecordTime(Me.nudMaxRecordTime.Value)
+                Rslt = g_main.m_THWConnection.MaxRecordTime(Me.nudMaxRecordTime.Value * 60)
                 If Rslt.ToUpper.Contains("SUCCESS") Then
                     Me.picMaxRecordTime.Image = My.Resources.Ok
                     Me.Refresh()

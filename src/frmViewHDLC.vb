@@ -12,12 +12,11 @@ Public Class frmViewHDLC
             If (m_chs Is Nothing) Then
                 m_chs = New clsChannelClient(nPort, lg, sServer, False, "", "", 0)
             Else
-                ' Setting False and then True restarts capture on channel 0 of the existing
-                ' client.
-                m_chs.IsCapRunning(0) = False
+                ' Setting False and then True restarts the HDLC capture of the existing client.
+                m_chs(False, 1) = False
             End If
 
-            m_chs.IsCapRunning(0) = True
+            m_chs(False, 1) = True
         Catch ex As Exception
 
         End Try
@@ -26,7 +25,7 @@ Public Class frmViewHDLC
     Public Sub CloseHDLC()
         Try
             If (Not m_chs Is Nothing) Then
-                m_chs.IsCapRunning(0) = False
+                m_chs(False, 1) = False
             End If
         Catch ex As Exception
 
