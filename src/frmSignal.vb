@@ -60,7 +60,7 @@ Public Class frmSignal
     Dim j As Int32
     j = Me.Width \ 128 * 128      ''//ensure  h/i *i
 
-    m_bitmap = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format16bppRgb555)
+    m_bitmap = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format32bppRgb)
     m_g = Graphics.FromImage(m_bitmap)
 
     Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw _

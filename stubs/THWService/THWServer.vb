@@ -148,12 +148,13 @@ Public Class THWServer
                             m_clients.Add(stream)
                         End SyncLock
                     Else
-                        Dim answer As String = Answer(command)
-                        If answer IsNot Nothing Then Send(stream, answer)
+                        Dim reply As String = Answer(command)
+                        If reply IsNot Nothing Then Send(stream, reply)
                     End If
                 End While
             Loop
         Catch ex As Exception
+            Console.Error.WriteLine("client left: " & ex.Message)
         End Try
         SyncLock m_clients
             m_clients.Remove(stream)
