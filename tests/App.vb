@@ -2,19 +2,25 @@ Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
-''' The program as Sub Main starts it, through clsMain on a UI thread of its own, with the Server
-''' setting pointing at the THW stand-in on this machine; started once for all tests.
+''' The program as Sub Main starts it, through clsMain on a UI thread of its own, connecting to
+''' the THW stand-in on this machine; started once for all tests.
 ''' </summary>
 Public Module App
     Public ReadOnly Service As New THWService.THWServer()
+    ''' <summary>The title of the register dialog that asked for the server at start.</summary>
+    Public RegisterAsked As String
     Private s_started As Boolean
 
+    ''' <summary>
+    ''' Starts the program with no server saved; the register dialog that asks for one is answered
+    ''' with localhost.
+    ''' </summary>
     Public Function Window() As frmMain
         SyncLock Service
             If Not s_started Then
                 s_started = True
                 Service.Start()
-                WelroNor.My.MySettings.Default.Server = "localhost"
+                WelroNor.My.MySettings.Default.Server = ""
                 Dim ui As New Thread(Sub()
                                          Dim program As New clsMain()
                                          program.MainFunction()
@@ -24,6 +30,10 @@ Public Module App
                 ui.IsBackground = True
                 ui.Start()
                 WaitFor(Function() g_main IsNot Nothing AndAlso g_main.IsHandleCreated, 30)
+                RegisterAsked = Modal(Nothing, Sub(f)
+                                                   CType(f, frmChooseServer).ServerNameMTB.Text = "localhost"
+                                                   CType(f, frmChooseServer).btnOK.PerformClick()
+                                               End Sub)
                 WaitFor(Function() Connected(), 30)
                 WaitFor(Function() Not g_main.SplashForm.Visible)
             End If
@@ -57,23 +67,39 @@ Public Module App
     End Sub
 
     ''' <summary>
-    ''' Starts open on the UI thread, waits for the modal window it shows, hands it to answer (by
-    ''' default it closes with OK) and returns the window's message.
+    ''' Starts open on the UI thread (when given), waits for the modal window that then shows last
+    ''' (a message box when boxOnly), hands it to answer (by default it closes with OK) without
+    ''' waiting, and returns the window's message or title.
     ''' </summary>
-    Public Function Modal(ByVal open As Action, Optional ByVal answer As Action(Of Form) = Nothing) As String
-        Dim before() As Form = UI(Function() Application.OpenForms.Cast(Of Form).ToArray())
-        g_main.BeginInvoke(open)
+    Public Function Modal(ByVal open As Action, Optional ByVal answer As Action(Of Form) = Nothing, Optional ByVal boxOnly As Boolean = False) As String
+        Dim before() As Form = {}
+        If open IsNot Nothing Then
+            before = UI(Function() Application.OpenForms.Cast(Of Form).ToArray())
+            g_main.BeginInvoke(open)
+        End If
         Dim dialog As Form = Nothing
         WaitFor(Function()
-                    dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not before.Contains(f))
+                    dialog = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not before.Contains(f) AndAlso
+                                                                                   (Not boxOnly OrElse f.GetType().Name = "MessageBoxForm"))
                     Return dialog IsNot Nothing
                 End Function)
         Dim field As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim text As String = If(field Is Nothing, dialog.Text, CStr(field.GetValue(dialog)))
-        Run(Sub()
-                If answer Is Nothing Then dialog.DialogResult = DialogResult.OK Else answer(dialog)
-            End Sub)
+        g_main.BeginInvoke(Sub()
+                               If answer Is Nothing Then dialog.DialogResult = DialogResult.OK Else answer(dialog)
+                           End Sub)
         Return text
+    End Function
+
+    ''' <summary>Answers a file dialog with path, which it then shows filled in.</summary>
+    Public Function PickFile(ByVal dialog As FileDialog, ByVal path As String) As Action(Of Form)
+        dialog.FileName = path
+        Return Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+    End Function
+
+    ''' <summary>The log lines shown, newest first.</summary>
+    Public Function LogLines() As String()
+        Return UI(Function() g_main.ListBox1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
     End Function
 End Module
 

@@ -26,6 +26,7 @@ Public Class DataPort
         m_kind = portKind
         m_channel = channel
         m_listener = New TcpListener(IPAddress.Loopback, port)
+        m_listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         m_listener.Start()
         THWServer.StartThread(AddressOf Accept)
     End Sub

@@ -76,6 +76,7 @@ Public Class THWServer
 
     Public Sub Start()
         m_listener = New TcpListener(IPAddress.Loopback, CommandPort)
+        m_listener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         m_listener.Start()
         StartThread(AddressOf AcceptClients)
         For Each card As CardState In Cards
