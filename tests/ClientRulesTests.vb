@@ -1,0 +1,44 @@
+''' <summary>The rules of clsTHWClient the jobs rest on: splitting, answers, events and errors.</summary>
+<Collection("App")>
+Public Class ClientRulesTests
+    <Fact>
+    Public Sub MessageCutAcrossTwoReadsIsLoggedOnceWhole()
+        Dim main As frmMain = App.Window()
+        Run(Sub() main.btnClearTHW.PerformClick())
+        main.m_THWConnection.GiveMsg("first half")
+        Thread.Sleep(300)
+        Assert.Empty(App.LogLines())
+        main.m_THWConnection.GiveMsg(" and second half.")
+        WaitFor(Function() App.LogLines().Length = 1)
+        Assert.Equal("localhost: first half and second half", App.LogLines()(0))
+    End Sub
+
+    <Fact>
+    Public Sub QueriesTakeTheirOwnAnswerOrNoAnswerAfterTwoSeconds()
+        Dim main As frmMain = App.Window()
+        Assert.StartsWith("TIME: ", main.m_THWConnection.Time)
+        Assert.StartsWith("CARDSETTING: Card 2", main.m_THWConnection.CardSetting("2"))
+        Dim clock As Stopwatch = Stopwatch.StartNew()
+        Assert.Equal("No Answer.", main.m_THWConnection.ClientsList)
+        Assert.InRange(clock.ElapsedMilliseconds, 1900, 4000)
+    End Sub
+
+    <Fact>
+    Public Sub EventsNeedANumericCardAndAKnownName()
+        Dim srv As TreeNode = ServerMenuTests.Cards()
+        Dim channel As TreeNode = UI(Function() srv.Nodes(1).Nodes(1))
+        App.Service.SendLine("**LEDSTATECHANGED|0|x|2|RED.**NOSUCHEVENT|0|2|2|RED.**LEDSTATECHANGED|0|2|2|GREEN.")
+        WaitFor(Function() channel.ForeColor = Color.Green)
+        App.Service.SendLine("**LEDSTATECHANGED|0|x|2|RED.**NOSUCHEVENT|0|2|2|RED.**LEDSTATECHANGED|0|2|1|RED.")
+        WaitFor(Function() srv.Nodes(1).Nodes(0).ForeColor = Color.Red)
+        Assert.Equal(Color.Green, UI(Function() channel.ForeColor))
+    End Sub
+
+    <Fact>
+    Public Sub CustomErrorDescriptionIgnoresSpacesLineBreaksAndCase()
+        Dim client As New clsTHWClient(Nothing, "nowhere")
+        Assert.Equal(" Invalid access to memory ", client.GetCustomErrorDescription(" 800703e6" & vbCrLf))
+        Assert.Equal(" A device attached to the system is not functioning", client.GetCustomErrorDescription("8007001F"))
+        Assert.Equal("", client.GetCustomErrorDescription("80070000"))
+    End Sub
+End Class
