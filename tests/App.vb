@@ -36,6 +36,7 @@ Public Module App
                                                End Sub)
                 WaitFor(Function() Connected(), 30)
                 WaitFor(Function() Not g_main.SplashForm.Visible)
+                Run(Sub() g_main.Bounds = New Rectangle(0, 0, 1280, 1024))
             End If
         End SyncLock
         Return g_main
@@ -125,3 +126,38 @@ End Class
 Public Class AppCollection
     Implements ICollectionFixture(Of AppFixture)
 End Class
+
+''' <summary>What a user does on the main window, and what the log then shows.</summary>
+Public Module Act
+    ''' <summary>A click on a control, as the mouse gives it.</summary>
+    Public Sub Click(ByVal c As Control)
+        Run(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty}))
+    End Sub
+
+    ''' <summary>Waits until a log line holds text.</summary>
+    Public Sub Logged(ByVal text As String)
+        WaitFor(Function() App.LogLines().Any(Function(l) l.Contains(text)))
+    End Sub
+
+    ''' <summary>Selects card n (counted from 1) in the expanded server, reading the cards first when
+    ''' missing.</summary>
+    Public Function SelectCard(ByVal n As Integer) As TreeNode
+        Dim srv As TreeNode = UI(Function() ServerMenuTests.Server())
+        If UI(Function() srv.Nodes.Count < 2 OrElse srv.Nodes(n - 1).Nodes.Count < 4) Then ServerMenuTests.Cards()
+        Run(Sub() srv.Expand())
+        Dim card As TreeNode = UI(Function() srv.Nodes(n - 1))
+        Run(Sub()
+                g_main.Tv.SelectedNode = srv
+                g_main.Tv.SelectedNode = card
+            End Sub)
+        Return card
+    End Function
+
+    ''' <summary>Selects channel k of card n (counted from 1) in the tree.</summary>
+    Public Function SelectChannel(ByVal n As Integer, ByVal k As Integer) As TreeNode
+        Dim card As TreeNode = SelectCard(n)
+        Dim channel As TreeNode = UI(Function() card.Nodes(k - 1))
+        Run(Sub() g_main.Tv.SelectedNode = channel)
+        Return channel
+    End Function
+End Module
