@@ -257,7 +257,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function GetPath(sSource As String) As String
         Try
-            If My.Computer.FileSystem.DirectoryExists("C:\TRT") = True Then My.Computer.FileSystem.CreateDirectory("C:\TRT")
+            If My.Computer.FileSystem.DirectoryExists("C:\TRT") = False Then My.Computer.FileSystem.CreateDirectory("C:\TRT")
             Dim i As Integer = 0
             While (My.Computer.FileSystem.FileExists("C:\TRT\tmp" + i.ToString + ".bin"))
                 i += 1

@@ -98,6 +98,16 @@ Public Module App
         Return Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
     End Function
 
+    ''' <summary>A new file path in a folder of its own; the file dialogs hang in folders with
+    ''' pictures in them.</summary>
+    Public Function NewFile(ByVal name As String, Optional ByVal text As String = Nothing) As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "welronor-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim path As String = IO.Path.Combine(folder, name)
+        If text IsNot Nothing Then IO.File.WriteAllText(path, text)
+        Return path
+    End Function
+
     ''' <summary>The log lines shown, newest first.</summary>
     Public Function LogLines() As String()
         Return UI(Function() g_main.ListBox1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
@@ -140,7 +150,7 @@ Public Module Act
     End Sub
 
     ''' <summary>Selects card n (counted from 1) in the expanded server, reading the cards first when
-    ''' missing.</summary>
+    ''' missing, and shows the card tab.</summary>
     Public Function SelectCard(ByVal n As Integer) As TreeNode
         Dim srv As TreeNode = UI(Function() ServerMenuTests.Server())
         If UI(Function() srv.Nodes.Count < 2 OrElse srv.Nodes(n - 1).Nodes.Count < 4) Then ServerMenuTests.Cards()
@@ -149,15 +159,27 @@ Public Module Act
         Run(Sub()
                 g_main.Tv.SelectedNode = srv
                 g_main.Tv.SelectedNode = card
+                g_main.TabControl1.SelectedTab = g_main.tbCard
             End Sub)
         Return card
     End Function
 
-    ''' <summary>Selects channel k of card n (counted from 1) in the tree.</summary>
+    ''' <summary>Selects channel k of card n (counted from 1) in the tree, after another channel so
+    ''' that the channel tab reads it, and shows the channel tab.</summary>
     Public Function SelectChannel(ByVal n As Integer, ByVal k As Integer) As TreeNode
         Dim card As TreeNode = SelectCard(n)
         Dim channel As TreeNode = UI(Function() card.Nodes(k - 1))
-        Run(Sub() g_main.Tv.SelectedNode = channel)
+        Run(Sub()
+                card.Expand()
+                g_main.Tv.SelectedNode = card.Nodes(k Mod 2)
+                g_main.Tv.SelectedNode = channel
+                g_main.TabControl1.SelectedTab = g_main.tbChannel
+            End Sub)
         Return channel
     End Function
+
+    ''' <summary>A key pressed in a control.</summary>
+    Public Sub Key(ByVal c As Control, ByVal k As Keys)
+        Run(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)}))
+    End Sub
 End Module
