@@ -31,7 +31,7 @@ Public Class clsAdvancedLogManager
             item.ForeColor = Color.Blue
             m_uc.AddLog(item)
             If Contains(sCard) Then
-                Items(sCard).AddLog(sChannel, sMsg)
+                Me(sCard).AddLog(sChannel, sMsg)
             Else
                 Dim card As New CCard(sCard, Me)
                 m_tc.TabPages.Add(New TabPage("Card " + sCard))
@@ -74,7 +74,7 @@ Public Class clsAdvancedLogManager
             item.ForeColor = Color.Blue
             m_uc.AddLog(item)
             If Contains(sChannel) Then
-                Items(sChannel).AddLog(sMsg)
+                Me(sChannel).AddLog(sMsg)
             Else
                 Dim channel As New CChannel(sChannel, Me)
                 ' A channel is itself a tab page, so it goes straight into the card's tab control.
@@ -112,7 +112,7 @@ Public Class clsAdvancedLogManager
             ' non-numeric channel throws here, and the Catch below then drops the message.
             sChannel = CInt(sChannel).ToString()
             If Contains(sServer) Then
-                Items(sServer).AddLog(sCard, sChannel, sMsg)
+                Me(sServer).AddLog(sCard, sChannel, sMsg)
             Else
                 Dim Server As New CServer(sServer)
                 Me.Add(Server)

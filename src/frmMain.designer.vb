@@ -1197,6 +1197,9 @@ Partial Class frmMain
         Me.Tv.BackColor = System.Drawing.Color.FromArgb(CType(CType(178, Byte), Integer), CType(CType(178, Byte), Integer), CType(CType(178, Byte), Integer))
         Me.Tv.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.Tv.ContextMenuStrip = Me.cmsRegister
+        Me.Tv.Controls.Add(Me.lblPoint)
+        Me.Tv.Controls.Add(Me.pbTV)
+        Me.Tv.Controls.Add(Me.StatusStrip1)
         Me.Tv.Cursor = System.Windows.Forms.Cursors.Hand
         Me.Tv.Dock = System.Windows.Forms.DockStyle.Left
         Me.Tv.FullRowSelect = True
@@ -1776,6 +1779,7 @@ Partial Class frmMain
         'StatusStrip1
         '
         Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lblTHWState, Me.ToolStripStatusLabel3})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 450)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
@@ -2024,6 +2028,7 @@ Partial Class frmMain
         '
         'pnlEvt
         '
+        Me.pnlEvt.ContextMenuStrip = Me.cmsEvt
         Me.pnlEvt.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlEvt.Location = New System.Drawing.Point(3, 3)
         Me.pnlEvt.Name = "pnlEvt"
