@@ -167,6 +167,9 @@ Namespace DevComponents.DotNetBar
 
         Public Sub New()
             AddHandler m_host.KeyDown, Sub(s, e) RaiseEvent KeyDown(Me, e)
+            ' Mono's finalizer of a tool strip text box lays out its text box off the UI thread and
+            ' fails when the process ends.
+            GC.SuppressFinalize(m_host)
         End Sub
         Public ReadOnly Property TextBox As TextBox
             Get
