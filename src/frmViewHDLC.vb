@@ -22,6 +22,10 @@ Public Class frmViewHDLC
         End Try
     End Sub
 
+    Private Sub frmViewHDLC_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        CloseHDLC()
+    End Sub
+
     Public Sub CloseHDLC()
         Try
             If (Not m_chs Is Nothing) Then
