@@ -146,6 +146,9 @@ Public Class ViewTests
             Run(Sub() m_main.btnChannelOnlinePlay.PerformClick())
             Run(Sub() m_main.chkAutoFreq.Checked = True)
         End Try
-        Assert.False(play.m_bOn OrElse UI(Function() m_main.m_channels("21104").m_bOnlinePlay))
+        Assert.False(UI(Function() m_main.m_channels("21104").m_bOnlinePlay))
+        Dim written As Integer = play.m_Player.iStart
+        Thread.Sleep(1000)
+        Assert.Equal(written, play.m_Player.iStart)
     End Sub
 End Class
