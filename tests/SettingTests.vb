@@ -10,6 +10,13 @@ Public Class SettingTests
                               m_main.cmbStereo.Text.Trim(), m_main.RingPatternCount.Value.ToString()})
     End Function
 
+    ''' <summary>Puts the stand-in's settings back as they were before a test.</summary>
+    Private Shared Sub Restore(ByVal before As Dictionary(Of String, String))
+        For Each pair As KeyValuePair(Of String, String) In before
+            App.Service.Settings(pair.Key) = pair.Value
+        Next
+    End Sub
+
     <Fact>
     Public Sub GeneralSettingsRefreshSaveAndReset()
         Dim before As New Dictionary(Of String, String)(App.Service.Settings)
@@ -31,9 +38,7 @@ Public Class SettingTests
             Click(m_main.btnRefresh)
             WaitFor(Function() m_main.nudFlashTime.Value = 650 AndAlso m_main.RingPatternCount.Value = 4)
         Finally
-            For Each pair As KeyValuePair(Of String, String) In before
-                App.Service.Settings(pair.Key) = pair.Value
-            Next
+            Restore(before)
         End Try
     End Sub
 
@@ -68,9 +73,7 @@ Public Class SettingTests
             WaitFor(Function() frm.IsDisposed)
             WaitFor(Function() App.Connected(), 20)
         Finally
-            For Each pair As KeyValuePair(Of String, String) In before
-                App.Service.Settings(pair.Key) = pair.Value
-            Next
+            Restore(before)
         End Try
     End Sub
 
