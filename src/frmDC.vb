@@ -1,4 +1,3 @@
-Imports System.Threading
 ''' <summary>
 ''' DC view. The Special16 clients in m_Ch16channels draw the level of each data channel in
 ''' m_Purechannels into m_bitmap; every timer tick shows that frame and starts a fresh one, as
@@ -8,7 +7,7 @@ Public Class frmDC
 
     Public m_bitmap As Bitmap
     Public m_g As Graphics
-    Public m_mutex As New Mutex(False)
+    Public m_mutex As New Threading.Mutex(False)
     Public m_Purechannels As New clsChannelClientsMgr()
     Public m_Ch16channels As New clsChannelClientsMgr()
     Private m_brsh As New SolidBrush(Color.Black)

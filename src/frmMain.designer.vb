@@ -504,7 +504,7 @@ Partial Class frmMain
         Me.pnlChannel.Controls.Add(Me.btnSaveMode, 0, 3)
         Me.pnlChannel.Controls.Add(Me.btnChannelSaveDC, 0, 8)
         Me.pnlChannel.Controls.Add(Me.gbChannelSendmode, 0, 0)
-        Me.pnlChannel.Controls.Add(Me.btnChannelChangeLedState, 1, 4)
+        Me.pnlChannel.Controls.Add(Me.btnChannelChangeLedState, 0, 4)
         Me.pnlChannel.Controls.Add(Me.btnChannelSaveState, 0, 7)
         Me.pnlChannel.Controls.Add(Me.btnChannelShowDC, 0, 6)
         Me.pnlChannel.Controls.Add(Me.btnChannelShowSignal, 0, 5)

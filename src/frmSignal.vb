@@ -146,6 +146,14 @@ Public Class frmSignal
       Me.TopMustToolStripMenuItem.Tag = Nothing
       Me.TopMustToolStripMenuItem.Text = "Disable Topmust"
       Me.TopMost = True
+      ' Mono's MDI manager keeps its handlers on the form after MdiParent is cleared, and they fail
+      ' on a free window, so they are taken off first.
+      Dim manager As Object = GetType(Form).GetField("window_manager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(Me)
+      If manager IsNot Nothing AndAlso manager.GetType().Name = "MdiWindowManager" Then
+        For Each name As String In {"LocationChanged", "SizeChanged", "TextChanged", "VisibleChanged"}
+          GetType(Control).GetEvent(name).RemoveEventHandler(Me, [Delegate].CreateDelegate(GetType(EventHandler), manager, "Form" & name & "Handler"))
+        Next
+      End If
       Me.MdiParent = Nothing
     End If
   End Sub

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
-
 ''' <summary>
 ''' The program as Sub Main starts it, through clsMain on a UI thread of its own, connecting to
 ''' the THW stand-in on this machine; started once for all tests.

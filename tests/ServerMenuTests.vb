@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>Job 4: the server node's menu, F5 and expanding the server.</summary>
 <Collection("App")>
 Public Class ServerMenuTests

@@ -53,6 +53,11 @@ Public Class ViewTests
         Assert.False(UI(Function() frm.Timer1.Enabled))
         Run(Sub() frm.PauseToolStripMenuItem.PerformClick())
         Assert.True(UI(Function() frm.Timer1.Enabled))
+        Run(Sub() frm.TopMustToolStripMenuItem.PerformClick())
+        Assert.True(UI(Function() frm.TopMost AndAlso frm.MdiParent Is Nothing))
+        Run(Sub() frm.Bounds = New Rectangle(50, 60, 500, 400))
+        Run(Sub() frm.TopMustToolStripMenuItem.PerformClick())
+        Assert.True(UI(Function() Not frm.TopMost AndAlso frm.MdiParent Is m_main))
         App.Modal(Sub() frm.ChangeBackColorToolStripMenuItem.PerformClick())
         WaitFor(Function() WelroNor.My.MySettings.Default.SignalBKG = frm.BackColor)
         Run(Sub() frm.Close())
@@ -126,6 +131,7 @@ Public Class ViewTests
     <Fact>
     Public Sub OnlinePlayFeedsThePlayerAndShowsItsBuffer()
         SelectChannel(1, 4)
+        Assert.True(UI(Function() m_main.btnChannelOnlinePlay.Width > m_main.pnlChannel.Width \ 2))
         Run(Sub() m_main.btnChannelOnlinePlay.PerformClick())
         Dim play As clsOnlinePlay = UI(Function() CType(m_main.m_play, clsOnlinePlay))
         Try

@@ -1,8 +1,6 @@
 ' Stand-in for the DevComponents DotNetBar control library (not available here): only the
 ' controls and members the program's designers and handlers use, each handing its work on to
 ' plain Windows Forms. Style-only properties are kept as plain values.
-Imports System.Collections.Generic
-Imports System.ComponentModel
 
 Namespace DevComponents.DotNetBar
 
@@ -222,8 +220,13 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
+    ''' <summary>A label whose text may carry markup tags; it shows the text without them.</summary>
     Public Class LabelX
         Inherits Label
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            TextRenderer.DrawText(e.Graphics, System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", ""), Font, ClientRectangle, ForeColor,
+                                  TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
+        End Sub
     End Class
 
     ''' <summary>A tool bar that shows its items.</summary>

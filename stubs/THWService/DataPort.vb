@@ -1,8 +1,5 @@
 ' Stand-in data ports of the THW service: a PCM tone per channel, A-law on Special0, DC frames
 ' on Special16 and HDLC frames now and then.
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
 
 ''' <summary>One listening data port; each client gets the stream of its kind until it leaves.</summary>
 Public Class DataPort

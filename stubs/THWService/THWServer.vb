@@ -1,9 +1,4 @@
 ' Stand-in for the THW service: the protocol, the cards' state and the answers computed from it.
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
 
 ''' <summary>What the service knows of one channel of a card.</summary>
 Public Class ChannelState
