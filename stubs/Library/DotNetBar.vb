@@ -188,7 +188,7 @@ Namespace DevComponents.DotNetBar
         Private m_popup As ContextMenuStrip
         Public ReadOnly SubItems As New List(Of BaseItem)
         Public ReadOnly Shortcuts As New List(Of eShortcut)
-        Public Property Checked As Boolean
+        Private m_checked As Boolean
         Public Property PressedImage As Image
         Public Property ImageFixedSize As Size
         Public Property ImagePosition As eImagePosition
@@ -197,6 +197,23 @@ Namespace DevComponents.DotNetBar
         Public Property AutoExpandOnClick As Boolean
         Public Property StopPulseOnMouseOver As Boolean
         Public Event PopupShowing As EventHandler
+
+        ''' <summary>A checked button is drawn with a highlighted frame.</summary>
+        Public Property Checked As Boolean
+            Get
+                Return m_checked
+            End Get
+            Set(ByVal value As Boolean)
+                m_checked = value
+                Invalidate()
+            End Set
+        End Property
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If m_checked Then ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.Highlight, 3, ButtonBorderStyle.Solid,
+                                                      SystemColors.Highlight, 3, ButtonBorderStyle.Solid, SystemColors.Highlight, 3, ButtonBorderStyle.Solid,
+                                                      SystemColors.Highlight, 3, ButtonBorderStyle.Solid)
+        End Sub
 
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
             If SubItems.Count = 0 Then
