@@ -210,9 +210,10 @@ Namespace DevComponents.DotNetBar
         End Property
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
-            If m_checked Then ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.Highlight, 3, ButtonBorderStyle.Solid,
-                                                      SystemColors.Highlight, 3, ButtonBorderStyle.Solid, SystemColors.Highlight, 3, ButtonBorderStyle.Solid,
-                                                      SystemColors.Highlight, 3, ButtonBorderStyle.Solid)
+            If Not m_checked Then Return
+            Using pen As New Pen(SystemColors.Highlight, 3)
+                e.Graphics.DrawRectangle(pen, 1, 1, Width - 3, Height - 3)
+            End Using
         End Sub
 
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
