@@ -67,9 +67,24 @@ Public Class ServerMenuTests
     End Sub
 
     <Fact>
-    Public Sub StartStopServiceReportsWhatTheServiceControllerSays()
+    Public Sub StartAndStopServiceFollowTheServiceState()
         Dim srv As TreeNode = UI(Function() Server())
-        Dim message As String = App.Modal(Sub() ClickMenu(srv, g_main.mnuTHWServerStart))
-        Assert.False(String.IsNullOrEmpty(message))
+        Dim opened As Func(Of String) = Function() UI(Function()
+                                                           g_main.Tv.SelectedNode = srv
+                                                           g_main.cmsRegister.Show(g_main.Tv, 0, 0)
+                                                           Dim text As String = g_main.mnuTHWServerStart.Text
+                                                           g_main.cmsRegister.Close()
+                                                           Return text
+                                                       End Function)
+        ' A click that shows a message leaves a modal window open.
+        Dim click As Action = Sub()
+                                  g_main.BeginInvoke(Sub() ClickMenu(srv, g_main.mnuTHWServerStart))
+                                  Assert.False(UI(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible)))
+                              End Sub
+        Assert.Equal("Start NorvivexTHW", opened())
+        click()
+        Assert.Equal("Stop NorvivexTHW", opened())
+        click()
+        Assert.Equal("Start NorvivexTHW", opened())
     End Sub
 End Class
