@@ -68,7 +68,7 @@ Partial Public Class frmMain
         Else
             ' Any key other than Enter is suppressed unless its key code converts to a digit
             ' character.
-            If IsNumeric(Chr(e.KeyValue)) = False Then
+            If IsNumeric(Chr(e.KeyCode)) = False Then
                 e.Handled = True
             End If
         End If

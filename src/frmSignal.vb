@@ -16,8 +16,9 @@ Public Class frmSignal
 
 
   Private Sub frmSignal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-    ' Closing only hides the form, so this instance, its bitmap and its channel list stay alive
-    ' for the next time it is shown.
+    ' Closing by the user only hides the form, so this instance, its bitmap and its channel list
+    ' stay alive for the next time it is shown.
+    If e.CloseReason <> CloseReason.UserClosing Then Return
     e.Cancel = True
     Me.Hide()
 

@@ -175,6 +175,24 @@ Public Module Act
         Return channel
     End Function
 
+    ''' <summary>Whether c, painted as it is now on white, shows text: dark pixels inside its
+    ''' border, right of where a check box draws its box.</summary>
+    Public Function ShowsText(ByVal c As Control) As Boolean
+        Return UI(Function()
+                      Using bmp As New Bitmap(c.Width, c.Height), g As Graphics = Graphics.FromImage(bmp)
+                          g.Clear(Color.White)
+                          GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New PaintEventArgs(g, c.ClientRectangle)})
+                          For x As Integer = 17 To c.Width - 5
+                              For y As Integer = 3 To c.Height - 4
+                                  Dim p As Color = bmp.GetPixel(x, y)
+                                  If CInt(p.R) + p.G + p.B < 300 Then Return True
+                              Next
+                          Next
+                      End Using
+                      Return False
+                  End Function)
+    End Function
+
     ''' <summary>A key pressed in a control.</summary>
     Public Sub Key(ByVal c As Control, ByVal k As Keys)
         Run(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)}))

@@ -37,6 +37,7 @@ Public Class CardTests
         Logged("localhost: REALIGN(1)!")
         Logged("localhost: RESETMSP(1)!")
         Run(Sub() ServerMenuTests.ClickMenu(card, m_main.mnuCardRealighn))
+        Assert.True(ShowsText(m_main.btnSaveCardData))
         Run(Sub() m_main.btnSaveCardData.PerformClick())
         Logged("localhost: SAVECARDDATA(1,1,TRUE)!")
         WaitFor(Function() m_card.SaveData)
@@ -74,6 +75,7 @@ Public Class CardTests
     <Fact>
     Public Sub CheckBoxesSendTheOppositeAndFollowTheEvents()
         SelectCard(1)
+        Assert.True(ShowsText(m_main.chkCardFPGAloopback) AndAlso ShowsText(m_main.chkCardAddState))
         Click(m_main.chkCardFPGAloopback)
         Assert.False(UI(Function() m_main.chkCardFPGAloopback.Checked))
         WaitFor(Function() m_main.chkCardFPGAloopback.Checked)

@@ -54,6 +54,7 @@ Public Class ChannelTests
         Key(m_main.txtVoxSensivity.TextBox, Keys.Enter)
         WaitFor(Function() m_state.VoxSensivity = 70)
         Run(Sub() m_main.txtVoxSensivity.TextBox.Text = "7a")
+        Key(m_main.txtVoxSensivity.TextBox, Keys.ShiftKey Or Keys.Shift)
         Key(m_main.txtVoxSensivity.TextBox, Keys.Enter)
         Thread.Sleep(500)
         Assert.Equal(70, m_state.VoxSensivity)
@@ -63,6 +64,7 @@ Public Class ChannelTests
     <Fact>
     Public Sub UserDtmfWatcherAndLoopbackSendTheirCommands()
         Dim channel As TreeNode = SelectChannel(1, 3)
+        Assert.True(ShowsText(m_main.btnUserDTMF))
         Run(Sub() m_main.txtUserDTMF.Text = "")
         Assert.Equal("Please set userdtmf", App.Modal(Sub() m_main.btnUserDTMF.PerformClick()))
         Run(Sub()

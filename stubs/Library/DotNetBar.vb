@@ -208,8 +208,28 @@ Namespace DevComponents.DotNetBar
                 Invalidate()
             End Set
         End Property
+
+        ''' <summary>Mono draws no text in a button lower than its padded line, as the designers'
+        ''' 16 to 18 px buttons are; the text is drawn here over the whole button instead, without
+        ''' its markup tags.</summary>
+        Private m_painting As Boolean
+        Public Overrides Property Text As String
+            Get
+                Return If(m_painting, "", MyBase.Text)
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            MyBase.OnPaint(e)
+            m_painting = True
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                m_painting = False
+            End Try
+            TextRenderer.DrawText(e.Graphics, System.Text.RegularExpressions.Regex.Replace(Text, "<[^>]*>", ""), Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText),
+                                  TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
             If Not m_checked Then Return
             Using pen As New Pen(SystemColors.Highlight, 3)
                 e.Graphics.DrawRectangle(pen, 1, 1, Width - 3, Height - 3)
@@ -223,13 +243,23 @@ Namespace DevComponents.DotNetBar
             End If
             RaiseEvent PopupShowing(Me, EventArgs.Empty)
             If m_popup Is Nothing Then
-                m_popup = New ContextMenuStrip()
+                m_popup = New Popup()
                 For Each item As BaseItem In SubItems
                     m_popup.Items.Add(item.Shown)
                 Next
             End If
             m_popup.Show(Me, 0, Height)
         End Sub
+
+        ''' <summary>A drop-down that leaves Enter in its focused text box to the text box; Mono's
+        ''' drop-down takes it first once it was clicked.</summary>
+        Private Class Popup
+            Inherits ContextMenuStrip
+            Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+                If keyData = Keys.Enter AndAlso Items.OfType(Of ToolStripTextBox)().Any(Function(t) t.Focused) Then Return False
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+        End Class
 
         ''' <summary>Hiding the button closes its drop-down.</summary>
         Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
@@ -411,6 +441,29 @@ Namespace DevComponents.DotNetBar.Controls
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
             SetChecked(Not MyBase.Checked, eEventSource.Mouse)
             MyBase.OnClick(e)
+        End Sub
+
+        ''' <summary>Mono draws no text in a check box lower than a line, as the designers' 15 px
+        ''' boxes are once their table rows take their margins; the text is drawn here instead,
+        ''' right of the box.</summary>
+        Private m_painting As Boolean
+        Public Overrides Property Text As String
+            Get
+                Return If(m_painting, "", MyBase.Text)
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            m_painting = True
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                m_painting = False
+            End Try
+            TextRenderer.DrawText(e.Graphics, Text, Font, New Rectangle(17, 0, Width - 17, Height), If(Enabled, ForeColor, SystemColors.GrayText),
+                                  TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
         End Sub
     End Class
 
