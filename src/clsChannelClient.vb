@@ -79,9 +79,10 @@ Public Class clsChannelClient
 
                         If m_bShow = True Then ShowSignal()
 
-                        ' Wraps the write position. m_Count is set to -bytes so the m_Count +=
-                        ' bytes below leaves it at 0. For example, 2000 + 48 gives -48, then 0.
-                        If bytes + m_Count > 2047 Then m_Count = 0 - bytes
+                        ' Wraps the write position before fewer than two bytes are left. m_Count is
+                        ' set to -bytes so the m_Count += bytes below leaves it at 0. For example,
+                        ' 2000 + 48 gives -48, then 0.
+                        If bytes + m_Count > 2046 Then m_Count = 0 - bytes
                     Else
                         For i = 0 To dataS.Length - 2 Step 2
                             m_arS(i / 2) = BitConverter.ToInt16(dataS, i)
@@ -174,9 +175,10 @@ Public Class clsChannelClient
     ''' on, so a channel draws again only after the form swaps in a new m_g.
     ''' </summary>
     Public Sub ShowSignal()
-        ' Waits at most 100 ms for the form's mutex and draws even if the wait timed out. The
-        ' mutex is released only if it was acquired.
+        ' Waits at most 100 ms for the form's mutex and draws nothing if the wait timed out, as
+        ' the form may be swapping its bitmap.
         Dim bLocked As Boolean = g_main.m_frmSignal.m_mutex.WaitOne(100, True)
+        If Not bLocked Then Return
         Try
             If m_g Is g_main.m_frmSignal.m_g Then
 
@@ -242,7 +244,7 @@ Public Class clsChannelClient
                     If m_ar(nRet) = 255 Then nRet += 1
 
 
-                    y1 = H / 2 - 2 - m_ar(nRet) * (H - 2) / 65534
+                    y1 = H - 2 - m_ar(nRet) * (H - 2) / 255
                     For i = 1 To g_main.m_frmSignal.m_bitmap.Width - 1
                         ' In 16-channel mode, bytes equal to 255 are also skipped inside the
                         ' trace, which shifts all later columns right.
@@ -285,7 +287,7 @@ Public Class clsChannelClient
                 Dim x1, y1, x2, y2 As Integer
                 Dim H As Integer = g_main.m_frmSignal.m_bitmap.Height
                 Try
-                    y1 = H / 2 - 2 - bRem(nRet) * (H - 2) / 65534
+                    y1 = H - 2 - bRem(nRet) * (H - 2) / 255
                     For i = 1 To g_main.m_frmSignal.m_bitmap.Width - 1
                         y2 = H - 2 - bRem(i + nRet) * (H - 2) / 255
                         g_main.m_frmSignal.m_g.DrawLine(sigPen, i - 1, y1, i, y2)
@@ -392,7 +394,6 @@ Public Class clsChannelClient
                             ShowAlawSignal(nlast, True)
                         End If
                     Catch ex As Exception
-                        m_iomutex.ReleaseMutex()
                         Exit Select
                     Finally
                         m_iomutex.ReleaseMutex()
@@ -522,7 +523,8 @@ Public Class clsChannelClient
 
         Catch e As SocketException
             Console.WriteLine("SocketException: {0}", e)
-
+        Finally
+            If m_client IsNot Nothing Then m_client.Close()
         End Try
 
     End Sub
@@ -632,8 +634,9 @@ Public Class clsChannelClient
         m_LogMgr = lg
         m_sServer = sServer
 
-        ' This is a named system mutex, so every client and process using the same port shares it.
-        m_iomutex = New Threading.Mutex(False, "Sig" & nPort.ToString)
+        ' Each client has a mutex of its own, so a blocked read of one client does not hold up
+        ' another on the same port.
+        m_iomutex = New Threading.Mutex(False)
 
         m_b16 = b16
         m_sCard = Card

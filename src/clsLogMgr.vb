@@ -19,7 +19,7 @@ Public Class clsLogMgr
             Try
                 ' Second attempt with a "_2" suffix; if it also fails, only the first error is
                 ' shown and fx stays Nothing.
-                clsLogMgr.sLogName = Application.StartupPath & "\" & Now.ToString.Replace(" "c, "-"c) & "_2.log"
+                clsLogMgr.sLogName = Application.StartupPath & "\" & Now.ToString.Replace(" "c, "-"c).Replace(":", "-").Replace("/", "-") & "_2.log"
                 fx = New StreamWriter(clsLogMgr.sLogName, True)
                 Me.Addlog("Start NorvivexContactManager Successfully", EnumMdl.enmLogState.Mediume)
 

@@ -116,10 +116,11 @@ Public Class clsOnlinePlay
         While (m_bActive)
             Try
                 ' With nothing queued, WaitOne blocks until StartPlay, ResumePlay or StopPlay sets
-                ' the event.
+                ' the event. A stop that came before the Reset is seen here instead.
                 If m_Q.Count = 0 Then
                     m_evt.Reset()
                 End If
+                If Not m_bActive Then Exit While
 
                 m_evt.WaitOne()
                 ' Held for the whole drain and released in Finally; a failed release is ignored.
@@ -169,7 +170,10 @@ Public Class clsOnlinePlay
                 ' next signal.
                 bCleared = False
                 Array.Clear(bEmpty, 0, bEmpty.Length)
-                m_Player.Add(bEmpty, False, nCur)
+                Try
+                    m_Player.Add(bEmpty, False, nCur)
+                Catch
+                End Try
                 m_evt.Reset()
             Finally
                 Try

@@ -50,7 +50,7 @@ Public Class clsTHWClient
                     scheck = "End of message"
                 Case "TIME?"
                     scheck = "TIME"
-                Case "CLIENTSLIST?"
+                Case "CLIENTS LIST?"
                     scheck = "CLIENTS LIST"
                 Case "CARDS?"
                     scheck = "CARDS:"
@@ -950,14 +950,14 @@ Retry:
     End Sub
     Private Sub MyNormalize(ByRef smsg As String)
         Dim ncutbyeLocation As Integer = -1
-        ncutbyeLocation = smsg.IndexOf(vbNullChar)
+        ' Leading CR and LF are removed one at a time from the front of the text.
+        ncutbyeLocation = 0
         While (ncutbyeLocation = 0) And (smsg.Length > 0)
             If (smsg.Chars(ncutbyeLocation) = ControlChars.Lf Or smsg.Chars(ncutbyeLocation) = ControlChars.Cr) Then
                 smsg = smsg.Remove(ncutbyeLocation, 1)
             Else
                 Exit While
             End If
-            ncutbyeLocation = smsg.IndexOf(vbNullChar)
         End While
     End Sub
     ''' <summary>
@@ -1123,10 +1123,12 @@ Retry:
         EnableCommands = False
     End Sub
     ''' <summary>
-    ''' Starts all three threads. Returns an empty string on success, or the exception message.
+    ''' Starts all three threads for sServer. Returns an empty string on success, or the
+    ''' exception message.
     ''' </summary>
     Public Function Connect(ByVal sServer As String) As String
         Try
+            m_sServer = sServer
             EnableConnection = True
             EnableMsg = True
             EnableCommands = True

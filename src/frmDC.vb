@@ -31,6 +31,7 @@ Public Class frmDC
     End Sub
 
     Private Sub NewFrame()
+        If m_g IsNot Nothing Then m_g.Dispose() : m_bitmap.Dispose()
         m_bitmap = New Bitmap(Me.Width, Math.Max(Me.Height - 46, 1), Imaging.PixelFormat.Format32bppRgb)
         m_bitmap.MakeTransparent()
         m_g = Graphics.FromImage(m_bitmap)
@@ -41,7 +42,8 @@ Public Class frmDC
     End Sub
 
     Private Sub frmDC_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim bLocked As Boolean = m_mutex.WaitOne(100)
+        ' Without the mutex the Special16 clients may be drawing, so this paint is skipped.
+        If Not m_mutex.WaitOne(100) Then Return
         Try
             For i As Integer = 0 To m_Purechannels.Count - 1
                 m_brsh.Color = m_Purechannels(i).m_color
@@ -51,7 +53,7 @@ Public Class frmDC
             NewFrame()
         Catch ex As Exception
         End Try
-        If bLocked Then m_mutex.ReleaseMutex()
+        m_mutex.ReleaseMutex()
     End Sub
 
     ''' <summary>

@@ -21,7 +21,7 @@ Public Class frmISDN
             End If
             m_chs(False, 1) = True
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub CloseHDLC()
@@ -203,28 +203,31 @@ Public Class frmISDN
                 Dim sp As String = SaveFileDialog1.FileName
                 ' CreateNew throws if the file already exists; the message box then shows the
                 ' error and nothing is written.
-                Dim f As New FileStream(sp, FileMode.CreateNew)
-                ' The extension test ignores case.
-                If sp.ToUpper.EndsWith(".BIN") Then
-                    For i = 0 To lvAll.Items.Count - 1
-                        Application.DoEvents()
-                        Dim bHDLC() As Byte = CType(lvAll.Items(i).Tag, Byte())
-                        f.Write(bHDLC, 0, bHDLC.Length)
-                        f.Flush()
-                        Me.Text = "View HDLC(" & i.ToString & ")"
-                    Next
-                Else
-                    For i = 0 To lvAll.Items.Count - 1
-                        Application.DoEvents()
-                        ' Only the Text column is saved, one row per line, newest first.
-                        Dim bT() As Byte = System.Text.Encoding.ASCII.GetBytes(lvAll.Items(i).SubItems(2).Text & vbNewLine)
-                        f.Write(bT, 0, bT.Length)
-                        f.Flush()
-                        Me.Text = "View HDLC(" & i.ToString & ")"
-                    Next
-                End If
-                f.Flush()
-                f.Close()
+                Using f As New FileStream(sp, FileMode.CreateNew)
+                    ' The rows are taken first, so rows added or cleared while DoEvents runs do not
+                    ' shift the ones being saved.
+                    Dim rows() As ListViewItem = lvAll.Items.Cast(Of ListViewItem)().ToArray()
+                    ' The extension test ignores case.
+                    If sp.ToUpper.EndsWith(".BIN") Then
+                        For i = 0 To rows.Length - 1
+                            Application.DoEvents()
+                            Dim bHDLC() As Byte = CType(rows(i).Tag, Byte())
+                            f.Write(bHDLC, 0, bHDLC.Length)
+                            f.Flush()
+                            Me.Text = "View HDLC(" & i.ToString & ")"
+                        Next
+                    Else
+                        For i = 0 To rows.Length - 1
+                            Application.DoEvents()
+                            ' Only the Text column is saved, one row per line, newest first.
+                            Dim bT() As Byte = System.Text.Encoding.ASCII.GetBytes(rows(i).SubItems(2).Text & vbNewLine)
+                            f.Write(bT, 0, bT.Length)
+                            f.Flush()
+                            Me.Text = "View HDLC(" & i.ToString & ")"
+                        Next
+                    End If
+                    f.Flush()
+                End Using
                 MsgBox("Succeded!")
             Catch ex As Exception
                 MsgBox(ex.Message)

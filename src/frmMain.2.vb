@@ -31,6 +31,7 @@ Partial Public Class frmMain
                 Show()
             End If
         End If
+        frm.Dispose()
     End Sub
 
 #End Region
@@ -48,7 +49,7 @@ Partial Public Class frmMain
             Dim c As Color = Color.FromArgb(r.Next(0, 255), r.Next(0, 255), r.Next(0, 255))
             ' The new pen copies the width of the first pen, so m_colors must already hold at
             ' least one.
-            Dim newPen As New System.Drawing.Pen(System.Drawing.Color.CadetBlue, m_colors.Item(0).Width)
+            Dim newPen As New System.Drawing.Pen(c, m_colors.Item(0).Width)
             m_colors.Add(newPen)
             Return newPen
 
@@ -274,10 +275,11 @@ Partial Public Class frmMain
             Next
             Try
                 Dim nods As New System.Collections.ArrayList
-                ' All nodes are collected before any is removed, so removals do not shift the
-                ' indexes still being read. An exception from an index past the end is swallowed,
-                ' and then nothing is removed.
-                For iIndex As Integer = count + 1 To CInt(IIf(count > 34, card.Nodes.Count - 4, card.Nodes.Count - 2))
+                ' The surplus channel nodes, from index count up to the last one before the
+                ' trailing nodes, are collected before any is removed, so removals do not shift
+                ' the indexes still being read. An exception from an index past the end is
+                ' swallowed, and then nothing is removed.
+                For iIndex As Integer = count To CInt(IIf(count > 34, card.Nodes.Count - 5, card.Nodes.Count - 3))
                     nods.Add(card.Nodes.Item(iIndex))
                 Next
 
@@ -292,6 +294,7 @@ Partial Public Class frmMain
 
     Private Sub PatternState(ByVal bOk As Boolean, ByVal sServer As String, ByVal sCard As String)
         Dim c As TreeNode = GetNode(sServer, sCard)
+        If IsNothing(c) Then Exit Sub
         If bOk Then
             c.ImageKey = CARDOK
             c.SelectedImageKey = CARDOK
@@ -331,7 +334,8 @@ Partial Public Class frmMain
                 c.Nodes(c.Nodes.Count - 1).SelectedImageKey = CHANNEL16OFFLINE
                 c.Nodes(c.Nodes.Count - 2).ImageKey = CHANNELZEROOFFLINE
                 c.Nodes(c.Nodes.Count - 2).SelectedImageKey = CHANNELZEROOFFLINE
-                If (real > 34) Then
+                ' Four trailing nodes only for more than 34 channels, as in CheckCard.
+                If (real - 2 > 34) Then
                     c.Nodes(c.Nodes.Count - 3).ImageKey = CHANNEL16OFFLINE
                     c.Nodes(c.Nodes.Count - 3).SelectedImageKey = CHANNEL16OFFLINE
                     c.Nodes(c.Nodes.Count - 4).ImageKey = CHANNELZEROOFFLINE
@@ -342,8 +346,8 @@ Partial Public Class frmMain
 
                     real -= 3
                 End If
-                ' real is the index of the last plain channel. With 36 nodes, 36 - 5 = 31 skips
-                ' the four trailing nodes and turns a count into an index, so nodes 31 down to 0
+                ' real is the index of the last plain channel. With 40 nodes, 40 - 5 = 35 skips
+                ' the four trailing nodes and turns a count into an index, so nodes 35 down to 0
                 ' go offline. With 12 nodes, 12 - 3 = 9.
                 For iIndex As Integer = real To 0 Step -1
                     c.Nodes(iIndex).ImageKey = CHANNELOFFLINE

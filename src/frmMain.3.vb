@@ -182,6 +182,8 @@ Partial Public Class frmMain
             Dim sChnl As String
             Dim sCrdName As String
             Dim nd As TreeNode
+            ' The sender's node is looked up by its name, before the label below extends it.
+            Dim sFrom As String = sServer
 
             ' Test-error and clear-error messages are never logged here.
             If sMsg.Contains("INCTESTERROR") OrElse sMsg.Contains("CLEARCARDERROR") Then Exit Sub
@@ -222,9 +224,10 @@ Partial Public Class frmMain
                         Dim nArr() As String
                         Dim sTmp As String
                         nArr = sMsg.Split("|")
-                        ' The last pipe field is passed whole to the error description lookup. A
-                        ' failed lookup still leaves the line marked red.
+                        ' The last pipe field is read as name:code, as below, and only the code is
+                        ' looked up. A failed lookup still leaves the line marked red.
                         sTmp = nArr(nArr.Length - 1)
+                        sTmp = sTmp.Split(":")(1)
                         sTmp = m_THWConnection.GetCustomErrorDescription(sTmp)
                         If sTmp.Length > 0 Then itm.Text = "[" & sTmp & "] " & itm.Text
                     Catch ex As Exception
@@ -238,11 +241,12 @@ Partial Public Class frmMain
                 s = sServer & ": " & sMsg
 
                 ' Each buffered line is inserted at the top, so the oldest ends lowest. DoEvents
-                ' lets the form repaint while a long backlog is flushed.
+                ' lets the form repaint while a long backlog is flushed; it runs after the line is
+                ' taken, so a log call it lets in finds the rest still buffered.
                 Do While m_arlogs.Count > 0
-                    Application.DoEvents()
                     ListBox1.Items.Insert(0, m_arlogs(0))
                     m_arlogs.RemoveAt(0)
+                    Application.DoEvents()
                 Loop
 
                 s = sServer & ": " & sMsg
@@ -283,7 +287,7 @@ Partial Public Class frmMain
                 End If
 
             End If
-            nd = GetNode(sServer)
+            nd = GetNode(sFrom)
             If nd IsNot Nothing Then
                 ' This reads as ImageKey <> CONNECTEDSERVER. Any log line from a server marks its
                 ' node connected, and both image keys are set so selecting the node keeps the
@@ -427,7 +431,7 @@ Partial Public Class frmMain
         If rwMode.ToUpper.Contains("R1") Then ReadToolStripMenuItem.Checked = True : chkFirstRead.Checked = True
         If rwMode.ToUpper.Contains("R2") Then ReadToolStripMenuItem.Checked = True : chkSecondRead.Checked = True
         If rwMode.ToUpper.Contains("R3") Then ReadToolStripMenuItem.Checked = True : chkThirdRead.Checked = True
-        If rwMode.ToUpper.Contains("W4") Then WriteToolStripMenuItem.Checked = True : chkThirdWrite.Checked = True
+        If rwMode.ToUpper.Contains("W3") Then WriteToolStripMenuItem.Checked = True : chkThirdWrite.Checked = True
     End Sub
     Private Sub SetsendMode(sendMode As String)
         sendMode = UCase(sendMode.Replace(vbCr, "").Replace(" ", ""))

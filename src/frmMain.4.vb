@@ -14,6 +14,8 @@ Partial Public Class frmMain
                     ' the bare card name for the server query.
                     Dim sCard As String = Tv.SelectedNode.Parent.Text.Replace("Card", "").Replace(" ", "")
                     Dim vals() As String = m_THWConnection(sCard).Replace(vbLf, "").Split(ControlChars.Cr)
+                    ' A short reply, such as "No Answer.", has no port row to read.
+                    If vals.Length < 21 Then Return
                     vals(20) = vals(20).Replace("Channel Special16:", "").Replace(" ", "").Replace("-", "")
                     ' Passing bOnlyDC True with bShow False only registers the 16 channel for
                     ' the data-channel view. Its signal display is left as it was.
@@ -121,7 +123,7 @@ Partial Public Class frmMain
                         m_channels(nPort.ToString()).m_bFixed = False
                         node.BackColor = Tv.Nodes(0).BackColor
                         node.StateImageIndex = 1
-                        CType(node.Tag, clsChannelInfo).m_bShowSignal = True
+                        CType(node.Tag, clsChannelInfo).m_bShowSignal = False
                         UpdateSignalForm(nPort.ToString(), False, False, True)
                     End If
                 End If
@@ -603,6 +605,7 @@ Partial Public Class frmMain
             Me.pnlCard.Enabled = False
             pbTV.Value = pbTV.Maximum
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' Runs after the catch-all Try, so the wait cursor is always reset.
         Tv.Cursor = Cursors.Default

@@ -11,34 +11,35 @@ Partial Public Class frmMain
     Private Sub SaveToFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToFileToolStripMenuItem.Click
         ' The designer maximum is kept here and restored after the save.
         Dim l As Integer = ProgressBarX1.Maximum
+        Dim bPaused As Boolean = m_bPauseLog
         If sfd.ShowDialog = DialogResult.OK Then
             Try
                 Dim sfile As String = sfd.FileName
                 ' The file is opened for append, so saving to an existing file adds to it.
-                Dim mstr As New StreamWriter(sfile, True)
+                Using mstr As New StreamWriter(sfile, True)
 
-                ' Logging is paused so the list cannot change while it is written. It is resumed
-                ' below, even if writing failed.
-                PauseToolStripMenuItem_Click(Me, Nothing)
-                ProgressBarX1.Maximum = ListBox1.Items.Count
-                ProgressBarX1.Visible = True
-                ProgressBarX1.Value = 0
-                ' Items are written from the last list entry to the first.
-                For k As Integer = ListBox1.Items.Count - 1 To 0 Step -1
-                    ' CR and LF are removed so every item takes exactly one line in the file.
-                    mstr.WriteLine(ListBox1.Items(k).Text.Replace(Chr(13), "").Replace(Chr(10), ""))
-                    mstr.Flush()
-                    ProgressBarX1.Value += 1
-                    ' DoEvents keeps the progress bar painting during long saves.
-                    Application.DoEvents()
-                Next
-                mstr.Close()
+                    ' Logging is paused so the list cannot change while it is written. It is
+                    ' resumed below, even if writing failed, unless the user had paused it.
+                    PauseToolStripMenuItem_Click(Me, Nothing)
+                    ProgressBarX1.Maximum = ListBox1.Items.Count
+                    ProgressBarX1.Visible = True
+                    ProgressBarX1.Value = 0
+                    ' Items are written from the last list entry to the first.
+                    For k As Integer = ListBox1.Items.Count - 1 To 0 Step -1
+                        ' CR and LF are removed so every item takes exactly one line in the file.
+                        mstr.WriteLine(ListBox1.Items(k).Text.Replace(Chr(13), "").Replace(Chr(10), ""))
+                        mstr.Flush()
+                        ProgressBarX1.Value += 1
+                        ' DoEvents keeps the progress bar painting during long saves.
+                        Application.DoEvents()
+                    Next
+                End Using
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
             ProgressBarX1.Visible = False
-            ResumeToolStripMenuItem_Click(Me, Nothing)
+            If Not bPaused Then ResumeToolStripMenuItem_Click(Me, Nothing)
             ProgressBarX1.Maximum = l
         End If
     End Sub
@@ -91,7 +92,7 @@ Partial Public Class frmMain
         ' read/write mode, 6 is E1 loopback and 8 is the watchdog. A change in the reply layout
         ' shifts every one of them.
         Dim lines() As String = m_THWConnection.CardSetting(GetSingleCard).Replace(vbLf, "").Split(vbCrLf)
-        If lines.Length > 7 Then
+        If lines.Length > 8 Then
             ' The value is the text after the first COLON separator. Boolean.Parse throws on
             ' anything other than True or False, and that exception ends the refresh in the
             ' caller's Catch.
@@ -432,10 +433,10 @@ Partial Public Class frmMain
                 ' The card id here comes from tbCard.Text with "Card" and spaces removed, not from
                 ' tbCard.Tag.
                 m_THWConnection.SendCommand("FPGALOOPBACK(" & tbCard.Text.Replace(" ", "").Replace("Card", "") & ",FALSE)!")
-                mnuCardFPGALoopback.Checked = True
+                mnuCardFPGALoopback.Checked = False
             Else
                 m_THWConnection.SendCommand("FPGALOOPBACK(" & tbCard.Text.Replace(" ", "").Replace("Card", "") & ",TRUE)!")
-                mnuCardFPGALoopback.Checked = False
+                mnuCardFPGALoopback.Checked = True
             End If
             e.Cancel = True
         End If

@@ -510,29 +510,30 @@ Partial Public Class frmMain
     Private Sub btnSaveTHW_Click(sender As Object, e As EventArgs) Handles btnSaveTHW.Click
         Dim nMax As Integer
         nMax = ProgressBarX1.Maximum
+        Dim bPaused As Boolean = m_bPauseLog
         If sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
                 Dim fname As String = sfd.FileName
-                Dim fo As New IO.StreamWriter(fname, True)
-                ' The log is toggled before the loop and toggled back afterward, so new entries
-                ' don't change the list while it is being written.
-                btnPauseTHW_Click(Me, Nothing)
-                ProgressBarX1.Maximum = ListBox1.Items.Count
-                ProgressBarX1.Visible = True
-                ProgressBarX1.Value = 0
-                For i As Integer = ListBox1.Items.Count - 1 To 0 Step -1
-                    fo.WriteLine(ListBox1.Items(i).Text.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, ""))
-                    fo.Flush()
-                    ProgressBarX1.Value += 1
-                    Application.DoEvents()
-                Next
-                fo.Close()
+                Using fo As New IO.StreamWriter(fname, True)
+                    ' The log is paused before the loop, unless the user had paused it, and resumed
+                    ' afterward, so new entries don't change the list while it is being written.
+                    If Not bPaused Then btnPauseTHW_Click(Me, Nothing)
+                    ProgressBarX1.Maximum = ListBox1.Items.Count
+                    ProgressBarX1.Visible = True
+                    ProgressBarX1.Value = 0
+                    For i As Integer = ListBox1.Items.Count - 1 To 0 Step -1
+                        fo.WriteLine(ListBox1.Items(i).Text.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, ""))
+                        fo.Flush()
+                        ProgressBarX1.Value += 1
+                        Application.DoEvents()
+                    Next
+                End Using
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
             ProgressBarX1.Maximum = nMax
             ProgressBarX1.Visible = False
-            btnPauseTHW_Click(Me, Nothing)
+            If Not bPaused Then btnPauseTHW_Click(Me, Nothing)
         End If
     End Sub
 
@@ -575,7 +576,8 @@ Partial Public Class frmMain
         chkHook.Checked = False
         ckHox.Checked = False
         chkConditional.Checked = False
-        If sLastArr.Length > 7 Then
+        chkNone.Checked = False
+        If sLastArr.Length > 8 Then
             str = sLastArr(8).Split(CChar(":"))(1)
             str = str.Replace(" ", "")
             Select Case str

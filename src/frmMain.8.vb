@@ -64,6 +64,7 @@ Partial Public Class frmMain
                     Me.btnVoxSensivity.Visible = True
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Else
             ' Any key other than Enter is suppressed unless its key code converts to a digit
@@ -195,7 +196,7 @@ Partial Public Class frmMain
                 sMode = sMode & "R3"
             End If
             If Me.chkThirdWrite.Checked Then
-                sMode = sMode & "W4"
+                sMode = sMode & "W3"
             End If
             ' With no box checked the mode falls back to "R1W3". Otherwise it concatenates the
             ' checked boxes in fixed order, e.g. first and third read give "R1R3".
@@ -206,7 +207,7 @@ Partial Public Class frmMain
             m_THWConnection.SendCommand("READWRITEMODE" & "(" & Me.tbCard.Tag & "," & sMode + ")!")
             Me.btnSaveCardData.Checked = False
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -232,7 +233,7 @@ Partial Public Class frmMain
         Me.Cursor = Cursors.WaitCursor
         Try
             ' Each command is followed by a 100 ms pause on the UI thread, so a full save blocks
-            ' for about one second. An exception skips every command after it.
+            ' for about one second. An exception skips every command after it and is shown.
             m_THWConnection.SendCommand("FLASHTIME(" & Me.nudFlashTime.Value.ToString & ")!") : System.Threading.Thread.Sleep(100)
             m_THWConnection.SendCommand("STATECLEAR(" & Me.nudClearStateTimeOut.Value.ToString & ")!") : System.Threading.Thread.Sleep(100)
             m_THWConnection.SendCommand("NUMBERCLEAR(" & Me.numberClearTimeOut.Value.ToString & ")!") : System.Threading.Thread.Sleep(100)
@@ -251,7 +252,7 @@ Partial Public Class frmMain
             End If
             m_THWConnection.SendCommand("STEREO(" & istereo.ToString & ")!") : System.Threading.Thread.Sleep(100)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         ' This line sits outside the Try so the cursor is restored even when a command fails.
         Me.Cursor = Cursors.Default

@@ -393,7 +393,6 @@ Partial Class frmMain
         Me.btnClearTHW.ImageFixedSize = New System.Drawing.Size(16, 16)
         Me.btnClearTHW.Location = New System.Drawing.Point(0, 21)
         Me.btnClearTHW.Name = "btnClearTHW"
-        Me.btnClearTHW.Shortcuts.Add(DevComponents.DotNetBar.eShortcut.CtrlS)
         Me.btnClearTHW.Size = New System.Drawing.Size(59, 21)
         Me.btnClearTHW.TabIndex = 14
         Me.btnClearTHW.Text = "Clear"
@@ -405,7 +404,6 @@ Partial Class frmMain
         Me.btnPauseTHW.Location = New System.Drawing.Point(65, 21)
         Me.btnPauseTHW.Name = "btnPauseTHW"
         Me.btnPauseTHW.PressedImage = My.Resources.Resources.PlayHS
-        Me.btnPauseTHW.Shortcuts.Add(DevComponents.DotNetBar.eShortcut.CtrlS)
         Me.btnPauseTHW.Size = New System.Drawing.Size(78, 21)
         Me.btnPauseTHW.TabIndex = 14
         Me.btnPauseTHW.Text = "Pause"
@@ -426,7 +424,6 @@ Partial Class frmMain
         Me.btnSendTHW.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
         Me.btnSendTHW.Location = New System.Drawing.Point(259, 21)
         Me.btnSendTHW.Name = "btnSendTHW"
-        Me.btnSendTHW.Shortcuts.Add(DevComponents.DotNetBar.eShortcut.CtrlS)
         Me.btnSendTHW.Size = New System.Drawing.Size(91, 21)
         Me.btnSendTHW.TabIndex = 2
         Me.btnSendTHW.Text = "Send to <b>THW</b>"

@@ -22,7 +22,7 @@ Public Class frmRecorderSetting
                     Me.Refresh()
                     ' Answering No stops here. Values not yet sent keep their Changed marker, and
                     ' Apply stays enabled.
-                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Return
+                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Me.Cursor = Cursors.Default : Return
                 End If
             End If
             If Me.picCidTimeOut.Image IsNot Nothing Then
@@ -33,7 +33,7 @@ Public Class frmRecorderSetting
                 Else
                     Me.picCidTimeOut.Image = My.Resources.Deleted
                     Me.Refresh()
-                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Return
+                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Me.Cursor = Cursors.Default : Return
                 End If
             End If
             If Me.picMaxRecordTime.Image IsNot Nothing Then
@@ -44,7 +44,7 @@ Public Class frmRecorderSetting
                 Else
                     Me.picMaxRecordTime.Image = My.Resources.Deleted
                     Me.Refresh()
-                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Return
+                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Me.Cursor = Cursors.Default : Return
                 End If
             End If
             If Me.picNumberClear.Image IsNot Nothing Then
@@ -55,7 +55,7 @@ Public Class frmRecorderSetting
                 Else
                     Me.picNumberClear.Image = My.Resources.Deleted
                     Me.Refresh()
-                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Return
+                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Me.Cursor = Cursors.Default : Return
                 End If
             End If
             If Me.picStateClear.Image IsNot Nothing Then
@@ -66,7 +66,7 @@ Public Class frmRecorderSetting
                 Else
                     Me.picStateClear.Image = My.Resources.Deleted
                     Me.Refresh()
-                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Return
+                    If MsgBox("An Error:" & Rslt & vbNewLine & "do you want to continue?", vbYesNo) = vbNo Then Me.Cursor = Cursors.Default : Return
                 End If
             End If
             Me.Cursor = Cursors.Default
@@ -122,7 +122,7 @@ Public Class frmRecorderSetting
             Dim NumberClearTimeoutValue As Integer = 600
             Dim CidTimeOutValue As Integer = 6
             Dim MaxRecordTimeValue As Integer = 324000
-            If lstSetting.Length > 4 Then
+            If lstSetting.Length > 5 Then
                 FlashTime = CType(lstSetting(1).Split(":"c)(1), Integer)
                 StateClearTimeOut = CType(lstSetting(2).Split(":"c)(1), Integer)
                 NumberClearTimeoutValue = CType(lstSetting(3).Split(":"c)(1), Integer)

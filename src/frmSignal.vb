@@ -160,13 +160,20 @@ Public Class frmSignal
   End Sub
 
   Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
-    Me.m_bitmap.Save("c:\tst.bmp")
+    If Me.SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+      Try
+        Me.m_bitmap.Save(Me.SaveFileDialog1.FileName, Imaging.ImageFormat.Bmp)
+      Catch ex As Exception
+        MsgBox(ex.Message)
+      End Try
+    End If
   End Sub
 
   Private Sub frmSignal_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
     Try
-      Me.m_mutex.WaitOne(100, True)
+      ' Without the mutex the receivers may be drawing, so this paint is skipped.
+      If Not Me.m_mutex.WaitOne(100, True) Then Exit Sub
 
       Try
         Dim i As Int32
@@ -181,8 +188,9 @@ Public Class frmSignal
 
         e.Graphics.DrawImageUnscaled(m_bitmap, 0, 10)
 
-        ' A fresh bitmap replaces the one just drawn, so each frame starts empty and old traces do
-        ' not pile up.
+        ' A fresh bitmap replaces the one just drawn, which is freed, so each frame starts empty
+        ' and old traces do not pile up.
+        Me.m_g.Dispose() : Me.m_bitmap.Dispose()
         Me.m_bitmap = New Bitmap(Me.Width, Me.Height - 46, Imaging.PixelFormat.Format32bppRgb)
         Me.m_bitmap.MakeTransparent()
         Me.m_g = Graphics.FromImage(m_bitmap)

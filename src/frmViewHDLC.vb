@@ -18,7 +18,7 @@ Public Class frmViewHDLC
 
             m_chs(False, 1) = True
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -193,15 +193,18 @@ Public Class frmViewHDLC
                 ' CreateNew throws if the file already exists. The catch then shows the message
                 ' and nothing is written.
                 fs = New IO.FileStream(sPath, IO.FileMode.CreateNew)
+                ' The rows are taken first, so rows added or cleared while DoEvents runs do not
+                ' shift the ones being saved.
+                Dim rows() As ListViewItem = lvAll.Items.Cast(Of ListViewItem)().ToArray()
 
                 ' A ".bin" name in any case writes the raw frames back to back, newest first, with
                 ' no separators. Any other name writes the Text column instead, with ASCII turning
                 ' non-ASCII characters into "?".
                 If (sPath.ToUpper.EndsWith(".BIN")) Then
-                    For i As Integer = 0 To lvAll.Items.Count - 1
+                    For i As Integer = 0 To rows.Length - 1
                         Application.DoEvents()
 
-                        bytes = lvAll.Items(i).Tag
+                        bytes = rows(i).Tag
 
                         fs.Write(bytes, 0, bytes.Length)
                         fs.Flush()
@@ -209,10 +212,10 @@ Public Class frmViewHDLC
                         Me.Text = "View HDLC(" + i.ToString + ")"
                     Next
                 Else
-                    For i As Integer = 0 To lvAll.Items.Count - 1
+                    For i As Integer = 0 To rows.Length - 1
                         Application.DoEvents()
 
-                        bytes = System.Text.Encoding.ASCII.GetBytes(lvAll.Items(i).SubItems(2).Text)
+                        bytes = System.Text.Encoding.ASCII.GetBytes(rows(i).SubItems(2).Text)
 
                         fs.Write(bytes, 0, bytes.Length)
                         fs.Flush()
@@ -227,6 +230,7 @@ Public Class frmViewHDLC
 
                 MsgBox("Succeded!")
             Catch ex As Exception
+                If fs IsNot Nothing Then fs.Close()
                 MsgBox(ex.Message)
             End Try
 
@@ -267,6 +271,7 @@ Public Class frmViewHDLC
             Try
                 sPath = SaveFileDialog1.FileName
                 fs = New IO.FileStream(sPath, IO.FileMode.CreateNew)
+                fs.Close()
 
                 MsgBox("Sucessfully Finished.")
             Catch ex As Exception

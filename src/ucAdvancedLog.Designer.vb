@@ -98,7 +98,6 @@ Partial Class ucAdvancedLog
         Me.btnClear.ImageFixedSize = New System.Drawing.Size(16, 16)
         Me.btnClear.Location = New System.Drawing.Point(0, 3)
         Me.btnClear.Name = "btnClear"
-        Me.btnClear.Shortcuts.Add(DevComponents.DotNetBar.eShortcut.CtrlS)
         Me.btnClear.Size = New System.Drawing.Size(59, 21)
         Me.btnClear.TabIndex = 14
         Me.btnClear.Text = "Clear"
@@ -110,7 +109,6 @@ Partial Class ucAdvancedLog
         Me.btnPause.Location = New System.Drawing.Point(65, 3)
         Me.btnPause.Name = "btnPause"
         Me.btnPause.PressedImage = My.Resources.Resources.PlayHS
-        Me.btnPause.Shortcuts.Add(DevComponents.DotNetBar.eShortcut.CtrlS)
         Me.btnPause.Size = New System.Drawing.Size(78, 21)
         Me.btnPause.TabIndex = 14
         Me.btnPause.Text = "Pause"

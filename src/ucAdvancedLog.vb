@@ -8,13 +8,16 @@ Public Class ucAdvancedLog
             Return
         End If
         If m_ar.Count Then
-            For i As Integer = 0 To m_ar.Count - 1
+            ' The buffer is taken whole first, so entries that a call let in by DoEvents buffers
+            ' or shows meanwhile are kept for it.
+            Dim ar As ArrayList = m_ar
+            m_ar = New ArrayList
+            For i As Integer = 0 To ar.Count - 1
                 If i Mod 2 = 0 Then Application.DoEvents()
                 ' Inserting each buffered entry at index 0 keeps the newest on top: buffered A, B,
                 ' C show as C, B, A.
-                lv.Items.Insert(0, m_ar(i))
+                lv.Items.Insert(0, ar(i))
             Next
-            m_ar.Clear()
         End If
         If l Is Nothing Then Return
         lv.Items.Insert(0, l)

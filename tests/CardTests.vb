@@ -8,7 +8,7 @@ Public Class CardTests
     Public Sub SelectingACardReadsItsSettingsIntoTabAndMenu()
         m_card.FpgaLoopBack = True
         m_card.WatchDog = True
-        m_card.ReadWriteMode = "R2W4"
+        m_card.ReadWriteMode = "R2W3"
         m_card.E1LoopBack = "DIGITAL"
         Try
             Dim card As TreeNode = SelectCard(1)
@@ -98,6 +98,9 @@ Public Class CardTests
         WaitFor(Function() m_card.ReadWriteMode = "R3")
         Click(m_main.chkThirdRead)
         WaitFor(Function() m_card.ReadWriteMode = "R1W3")
+        Click(m_main.chkThirdWrite)
+        WaitFor(Function() m_card.ReadWriteMode = "W3")
+        Click(m_main.chkThirdWrite)
         m_card.ReadWriteMode = "R1R3"
     End Sub
 

@@ -18,8 +18,9 @@ Public Class ClientRulesTests
         Dim main As frmMain = App.Window()
         Assert.StartsWith("TIME: ", main.m_THWConnection.Time)
         Assert.StartsWith("CARDSETTING: Card 2", main.m_THWConnection.CardSetting("2"))
+        Assert.StartsWith("CLIENTS LIST: 1", main.m_THWConnection.ClientsList)
         Dim clock As Stopwatch = Stopwatch.StartNew()
-        Assert.Equal("No Answer.", main.m_THWConnection.ClientsList)
+        Assert.Equal("No Answer.", New clsTHWClient(Nothing, "nowhere").Time)
         Assert.InRange(clock.ElapsedMilliseconds, 1900, 4000)
     End Sub
 

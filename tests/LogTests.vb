@@ -19,6 +19,10 @@ Public Class LogTests
         WaitFor(Function() Line("RING|0|1|3|2") IsNot Nothing)
         Assert.Equal(Color.Blue, Line("RING|0|1|3|2").ForeColor)
         Assert.Equal(Color.Beige, Line("localhost: *a comment").ForeColor)
+        Run(Sub() main.btnClearTHW.PerformClick())
+        main.m_THWConnection.GiveMsg(vbCrLf & "*Please Enter your Password.")
+        Logged("localhost: [****]")
+        Assert.Equal(Color.Beige, Line("localhost: *Please Enter your Password").ForeColor)
 
         Run(Sub() main.btnPauseTHW.PerformClick())
         Assert.Equal("Resume", UI(Function() main.btnPauseTHW.Text))
@@ -51,8 +55,25 @@ Public Class LogTests
         WaitFor(Function() IO.File.ReadAllLines(path).Length = 3)
         Assert.Equal({"before", "localhost: first line", "localhost: second line"}, IO.File.ReadAllLines(path))
         IO.File.Delete(path)
+        Dim full As String = App.NewFile("full.txt")
+        Process.Start("ln", "-s /dev/full " & full).WaitForExit()
+        App.Modal(Sub() main.SaveToFileToolStripMenuItem.PerformClick(), App.PickFile(main.sfd, full))
+        App.Modal(Nothing, Sub(box) box.DialogResult = DialogResult.Yes, True)
+        Assert.NotEmpty(App.Modal(Nothing, Nothing, True))
         Assert.NotNull(App.Modal(Sub() main.ShowSavedDataToolStripMenuItem.PerformClick()))
         Assert.Equal(UI(Function() main.FontDialog1.Font), UI(Function() main.ListBox1.Font))
+    End Sub
+
+    <Fact>
+    Public Sub LogLineFromAnotherServerMarksThatServer()
+        Dim main As frmMain = App.Window()
+        Dim other As TreeNode = UI(Function() main.Tv.Nodes(0).Nodes.Add("other", "other", "StoppedServer.png", "StoppedServer.png"))
+        Try
+            Run(Sub() main.AddTHWLog("other", "RING|0|0|2|3", TMsgType.Event))
+            Assert.Equal("ConnectedServer.png", UI(Function() other.ImageKey))
+        Finally
+            Run(Sub() other.Remove())
+        End Try
     End Sub
 
     <Fact>

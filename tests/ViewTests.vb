@@ -53,6 +53,12 @@ Public Class ViewTests
         WaitFor(Function() frm.m_Purechannels.Contains("21160") AndAlso m_main.m_channels("21160").m_b16)
         Run(Sub() m_main.Tv.SelectedNode = card.Nodes(4))
         WaitFor(Function() frm.m_Purechannels.Contains("21150"))
+        Dim frame As Bitmap = UI(Function() frm.m_bitmap)
+        WaitFor(Function() frm.m_bitmap IsNot frame)
+        Assert.ThrowsAny(Of ArgumentException)(Function() frame.Width)
+        Dim picture As String = App.NewFile("signal.bmp")
+        App.Modal(Sub() frm.SaveToolStripMenuItem.PerformClick(), App.PickFile(frm.SaveFileDialog1, picture))
+        WaitFor(Function() IO.File.Exists(picture) AndAlso IO.File.ReadAllBytes(picture).Take(2).SequenceEqual({CByte(AscW("B"c)), CByte(AscW("M"c))}))
         Run(Sub() frm.PauseToolStripMenuItem.PerformClick())
         Assert.False(UI(Function() frm.Timer1.Enabled))
         Run(Sub() frm.PauseToolStripMenuItem.PerformClick())
@@ -89,6 +95,14 @@ Public Class ViewTests
             Assert.Equal(held, UI(Function() frm.lvAll.Items.Count))
             Run(Sub() frm.btnPause.PerformClick())
             WaitFor(Function() frm.lvAll.Items.Count >= held + 3)
+            Dim other As New clsChannelClient(21170, m_main.p_logmgr, "localhost", False, "", "", 0)
+            other.m_iomutex.WaitOne()
+            Try
+                held = UI(Function() frm.lvAll.Items.Count)
+                WaitFor(Function() frm.lvAll.Items.Count >= held + 2)
+            Finally
+                other.m_iomutex.ReleaseMutex()
+            End Try
             Run(Sub() frm.btnClear.PerformClick())
             Assert.Equal(0, UI(Function() frm.lvAll.Items.Count))
             WaitFor(Function() frm.lvAll.Items.Count >= 1)

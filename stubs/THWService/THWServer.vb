@@ -219,6 +219,10 @@ Public Class THWServer
                 Return "THW Service stand-in version 1"
             Case "TIME"
                 Return "TIME: " & Now.ToString("yyyy/MM/dd HH:mm:ss")
+            Case "CLIENTS LIST"
+                SyncLock m_clients
+                    Return "CLIENTS LIST: " & m_clients.Count
+                End SyncLock
             Case "CARDS"
                 Dim rows As New List(Of String) From {"CARDS: " & Cards.Count}
                 For Each c As CardState In Cards
@@ -353,7 +357,7 @@ Public Class THWServer
 
     Private Shared Function Help() As String
         Return String.Join(vbCrLf, "*-------------- symbols Description ------------------",
-            "ABOUT? TIME? CARDS? SETTING? : service queries",
+            "ABOUT? TIME? CLIENTS LIST? CARDS? SETTING? : service queries",
             "CARDS STRUCT(c)? CARDSETTING(c)? CHANNELSETTING(c,ch)? ONLINEINFO(c,ch)? SAVESTATE(c,ch)? : card and channel queries",
             "FLASHTIME(v)! STATECLEAR(v)! NUMBERCLEAR(v)! CIDTIMEOUT(v)! MAXRECORDTIME(v)! RESETMSPTIME(v)! REALIGHNTIME(v)! RINGPATTERNCOUNT(v)! USBWATCHER(v)! STEREO(v)! : settings",
             "FPGALOOPBACK(c,v)! WATCHDOGTIMERSTATE(c,v)! ADDSTATE(c,v)! READWRITEMODE(c,m) E1LOOPBACK(c,m) DETACH(c)! REALIGN(c)! RESETMSP(c)! RESETE1(c)! DOWNLOADTMS(c)! DOWNLOADFPGA(c)! DOWNLOADFIRMWARE(c)! SAVECARDDATA(c,s,v)! : cards",
