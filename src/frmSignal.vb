@@ -188,12 +188,13 @@ Public Class frmSignal
 
         e.Graphics.DrawImageUnscaled(m_bitmap, 0, 10)
 
-        ' A fresh bitmap replaces the one just drawn, which is freed, so each frame starts empty
-        ' and old traces do not pile up.
-        Me.m_g.Dispose() : Me.m_bitmap.Dispose()
+        ' A fresh bitmap replaces the one just drawn, which is then freed, so each frame starts
+        ' empty and old traces do not pile up.
+        Dim shown As Bitmap = Me.m_bitmap, shownG As Graphics = Me.m_g
         Me.m_bitmap = New Bitmap(Me.Width, Me.Height - 46, Imaging.PixelFormat.Format32bppRgb)
         Me.m_bitmap.MakeTransparent()
         Me.m_g = Graphics.FromImage(m_bitmap)
+        shownG.Dispose() : shown.Dispose()
       Catch
 
       End Try
