@@ -34,7 +34,7 @@ Public Class clsChannelClient
     Public m_sServer As String = ""
     Public m_sCard As String = ""
     Public m_sChannel As String = ""
-    Public m_DCType As Int32 = 2
+    Public m_DCType As Int32 = clsDCMgr.enmDCType.mul16
 
     Public m_nch As Int16 = 0
     Public m_b16 As Boolean = False
@@ -59,7 +59,6 @@ Public Class clsChannelClient
     ''' </summary>
     Public Sub pcm(ByRef stream As NetworkStream)
         Dim i As Integer = 0, m As Integer = 0
-        Dim tempArray(512) As Byte
         While True
             Try
                 If m_iomutex.WaitOne() Then
@@ -68,7 +67,7 @@ Public Class clsChannelClient
                         ' The byte count is rounded down to even so each 16-bit sample stays on a
                         ' two-byte boundary. For example, m_Count = 2001 gives m = 47, so at most
                         ' 46 bytes are read.
-                        bytes = stream.Read(dataS, m_Count, m - (m Mod 2)) ' / 2 * 2
+                        bytes = stream.Read(dataS, m_Count, m - (m Mod 2))
                         nRead += bytes
 
                         ' The whole buffer is decoded on every pass, so m_arS also holds older
@@ -184,7 +183,7 @@ Public Class clsChannelClient
 
             Else
                 Dim sigPen As New Pen(m_color)
-                Dim x1, y1, x2, y2 As Integer
+                Dim y1, y2 As Integer
                 Dim H As Integer = g_main.m_frmSignal.m_bitmap.Height
                 Try
                     ' A 16-bit sample maps around the vertical middle. With H = 202, sample 0
@@ -235,7 +234,7 @@ Public Class clsChannelClient
             If m_g Is g_main.m_frmSignal.m_g Then
             Else
                 Dim sigPen As New Pen(m_color)
-                Dim x1, y1, x2, y2 As Integer
+                Dim y1, y2 As Integer
                 Dim H As Integer = g_main.m_frmSignal.m_bitmap.Height
                 Try
                     ' Skips up to three leading bytes equal to 255 before the first point.
@@ -284,7 +283,7 @@ Public Class clsChannelClient
             If m_g Is g_main.m_frmSignal.m_g Then
             Else
                 Dim sigPen As New Pen(m_color)
-                Dim x1, y1, x2, y2 As Integer
+                Dim y1, y2 As Integer
                 Dim H As Integer = g_main.m_frmSignal.m_bitmap.Height
                 Try
                     y1 = H - 2 - bRem(nRet) * (H - 2) / 255
@@ -309,7 +308,7 @@ Public Class clsChannelClient
             If m_g Is g_main.m_frmSignal.m_g Then
             Else
                 Dim sigPen As New Pen(m_color)
-                Dim x1, y1, x2, y2 As Integer
+                Dim y1, y2 As Integer
                 Dim H As Integer = g_main.m_frmSignal.m_bitmap.Height
                 Try
                     y1 = H / 2 - 2 - 1 * (H - 2) / 65534
@@ -406,7 +405,7 @@ Public Class clsChannelClient
 
     End Sub
     ''' <summary>
-    ''' FindIndex predicate. Alow uses it to start the trace at the first byte equal to 46, or at 0
+    ''' FindIndex predicate. Alaw uses it to start the trace at the first byte equal to 46, or at 0
     ''' if none is found.
     ''' </summary>
     Private Shared Function Find46(ByVal bItem As Byte) As Boolean
@@ -414,7 +413,7 @@ Public Class clsChannelClient
     End Function
 
 
-    Public Sub Alow(ByRef stream As NetworkStream)
+    Public Sub Alaw(ByRef stream As NetworkStream)
         Dim nRet As Integer = 0
         While True
             Try
@@ -463,7 +462,6 @@ Public Class clsChannelClient
 
 
                     Dim rb(bytes) As Byte
-                    sData = ""
                     sData = Encoding.Default.GetString(dataS, 0, bytes)
                     Array.ConstrainedCopy(dataS, 0, rb, 0, bytes)
 
@@ -494,8 +492,6 @@ Public Class clsChannelClient
 
             Dim stream As NetworkStream = m_client.GetStream()
 
-            Dim responseData As [String] = [String].Empty
-
             m_Count = 0
             m_ar = data
 
@@ -506,7 +502,7 @@ Public Class clsChannelClient
                     If m_nType = 1 Then
                         HDLC(stream)
                     Else
-                        Alow(stream)
+                        Alaw(stream)
                     End If
                 Else
                     ch16(stream)
@@ -657,8 +653,7 @@ Public Class clsChannelClient
 
             Else
 
-                Dim x1, y1, x2 As Integer
-                Dim y2 As Integer
+                Dim y1, y2 As Integer
                 Dim nstep As Int32
                 Dim nSample As Int32 = 0
                 Dim nValue As Int32 = 0
@@ -668,7 +663,6 @@ Public Class clsChannelClient
                     ' Ten steps across the width, each nstep pixels wide.
                     nstep = g_main.m_frmDC.m_bitmap.Width / (10)
                     Dim vf As Integer
-                    Dim nmax As Integer
 
                     For i = 0 To m_pureChannels.Count - 1
                         p.Color = m_pureChannels.Item(i).m_color
@@ -729,7 +723,6 @@ Public Class clsChannelClient
     ''' </summary>
     Public Function GetDCPath() As String
         Try
-            Dim s As String = Application.StartupPath
             If My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\DC") = False Then
                 My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\DC")
             End If

@@ -746,16 +746,13 @@ Retry:
             ClearCommands()
             m_client = New TcpClient(m_sServer, port)
             Dim bytes As [Byte]()
-            Dim s As String
 
             Dim stream As NetworkStream = m_client.GetStream()
-            Dim strbld As New System.Text.StringBuilder
             ' Receive the TcpServer.response.
             Dim resp As String
 
             ' Buffer to store the response bytes.
             bytes = New [Byte](256) {}
-            s = String.Empty
             m_Count = 0
             Do
                 Try

@@ -9,7 +9,7 @@ Public Class clsucEventMgr
     End Function
     Private Function normalize(ByVal sString As String) As String
         ' Removes every space, CR and LF so one card and channel always map to a single key.
-        Return sString.Replace(" ", "").Replace(ChrW(10), "").Replace(ChrW(13), "")
+        Return sString.Replace(" ", "").Replace(ControlChars.Lf, "").Replace(ControlChars.Cr, "")
     End Function
     ''' <summary>
     ''' Returns the existing panel; with bCreate a missing one is docked at the top of pnlEvt and

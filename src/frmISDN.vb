@@ -81,7 +81,6 @@ Public Class frmISDN
             Try
                 ' Logs for any other port are ignored.
                 If (m_nPort = nPort) Then
-                    Dim bFirstZero As Boolean = False
                     Dim nStart As Integer = -1
                     Dim i As Integer
                     ' The marker search starts at 1 and stops at Length-3, so i-1 and i+1 stay in

@@ -27,7 +27,7 @@ Partial Public Class frmMain
                     ' Items are written from the last list entry to the first.
                     For k As Integer = ListBox1.Items.Count - 1 To 0 Step -1
                         ' CR and LF are removed so every item takes exactly one line in the file.
-                        mstr.WriteLine(ListBox1.Items(k).Text.Replace(Chr(13), "").Replace(Chr(10), ""))
+                        mstr.WriteLine(ListBox1.Items(k).Text.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, ""))
                         mstr.Flush()
                         ProgressBarX1.Value += 1
                         ' DoEvents keeps the progress bar painting during long saves.
@@ -425,9 +425,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkCardFPGAloopback_CheckedChanging(ByVal sender As Object, ByVal e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles chkCardFPGAloopback.CheckedChanging
-        ' Only event sources other than 2 are handled. The command asks the server for the
+        ' Only changes not made by code are handled. The command asks the server for the
         ' opposite of the current state, and the local change is cancelled.
-        If e.EventSource <> 2 Then
+        If e.EventSource <> DevComponents.DotNetBar.eEventSource.Code Then
 
             If chkCardFPGAloopback.Checked Then
                 ' The card id here comes from tbCard.Text with "Card" and spaces removed, not from
@@ -445,7 +445,7 @@ Partial Public Class frmMain
     Private Sub chkCardWatchDogTimer_CheckedChanging(ByVal sender As Object, ByVal e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles chkCardWatchDogTimer.CheckedChanging
         ' Same pattern as FPGA loopback. The opposite state is sent, the box is set here, and the
         ' pending change is cancelled.
-        If e.EventSource <> 2 Then
+        If e.EventSource <> DevComponents.DotNetBar.eEventSource.Code Then
             If chkCardWatchDogTimer.Checked Then
                 m_THWConnection.SendCommand("WATCHDOGTIMERSTATE(" + tbCard.Tag + ",FALSE)!")
                 chkCardWatchDogTimer.Checked = False

@@ -93,7 +93,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ShowDC(bShow As Boolean, SelNode As TreeNode)
         Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
-        Dim Sp16Node As TreeNode = CType(Cinfo.m_ch16, TreeNode)
+        Dim Sp16Node As TreeNode = Cinfo.m_ch16
         Dim C16info As clsChannelInfo = CType(Sp16Node.Tag, clsChannelInfo)
         If bShow = True Then
             Dim ConnectedObj As clsChannelClient
@@ -132,7 +132,7 @@ Partial Public Class frmMain
                 ' more children are left unchanged.
                 If SelNode.Parent.Nodes.Count < 32 Then
                     m_channels.Item(X.ToString).m_nch = CShort(SelNode.Parent.Nodes.Count - 2)
-                    m_channels.Item(X.ToString).m_DCType = 2
+                    m_channels.Item(X.ToString).m_DCType = clsDCMgr.enmDCType.mul16
                     m_channels.Item(X.ToString).m_bShowDC = True
                 End If
                 If DCForm.TopMost Then

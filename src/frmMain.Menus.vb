@@ -12,10 +12,10 @@ Partial Public Class frmMain
         If Not Tv.SelectedNode Is Nothing Then
             Try
                 ' Node text such as "Card 3" is reduced to "3" before the lookup.
-                Dim sRead As String = m_THWConnection(Tv.SelectedNode.Text.Replace(" ", "").Replace("Card", "").Replace(Chr(13), "").Replace(Chr(10), ""))
+                Dim sRead As String = m_THWConnection(Tv.SelectedNode.Text.Replace(" ", "").Replace("Card", "").Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, ""))
                 ' Line feeds are dropped and the reply is split on carriage returns. The rows are
                 ' then read by fixed index (1-5, 7-10, 12, 16, 19, 20, 25).
-                Dim sStructFields As String() = sRead.Replace(Chr(10), "").Split(Chr(13))
+                Dim sStructFields As String() = sRead.Replace(ControlChars.Lf, "").Split(ControlChars.Cr)
                 ' BoardJumper ID: 0x11
                 Dim fields() As String = sStructFields(1).Split(":")
                 ' Only the text between the first and second colon is shown, leading space
@@ -459,8 +459,8 @@ Partial Public Class frmMain
     ''' CardStruct is ByRef, so the caller's string also loses its line feeds.
     ''' </summary>
     Private Function GetDataChannelport(ByRef CardStruct As String, ByVal nChannel As Integer) As String
-        CardStruct = CardStruct.Replace(Chr(10), "")
-        Dim fields() As String = CardStruct.Split(Chr(13))
+        CardStruct = CardStruct.Replace(ControlChars.Lf, "")
+        Dim fields() As String = CardStruct.Split(ControlChars.Cr)
         Dim fieldsChannel() As String
         Dim nPort As Integer = 0
 
@@ -478,8 +478,8 @@ Partial Public Class frmMain
 
     End Function
     Private Function GetChannelCount(ByRef CardStruct As String, chtype As EnumMdl.enmChannelType) As Integer
-        CardStruct = CardStruct.Replace(Chr(10), "")
-        Dim fields() As String = CardStruct.Split(Chr(13))
+        CardStruct = CardStruct.Replace(ControlChars.Lf, "")
+        Dim fields() As String = CardStruct.Split(ControlChars.Cr)
         Dim fieldsChannel() As String
         Dim nPort As Integer = 0
         Dim nRow As Integer = 0
@@ -515,8 +515,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function GetSpesianchannelPort(ByVal CardStruct As String, ByVal bZeroChannel As Boolean, ByVal nCount As Integer) As String
         Try
-            CardStruct = CardStruct.Replace(Chr(10), "")
-            Dim fields() As String = CardStruct.Split(Chr(13))
+            CardStruct = CardStruct.Replace(ControlChars.Lf, "")
+            Dim fields() As String = CardStruct.Split(ControlChars.Cr)
             Dim fieldsChannel() As String
             If fields.Length > 20 Then
                 If bZeroChannel Then
@@ -545,7 +545,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function GetDataChannelport(ByVal sServer As String, ByVal sCard As String, ByVal sChannel As String) As String
         Dim stagstruct As String = m_THWConnection.CardInfo(sCard)
-        Dim fields() As String = stagstruct.Replace(Chr(10), "").Split(Chr(13))
+        Dim fields() As String = stagstruct.Replace(ControlChars.Lf, "").Split(ControlChars.Cr)
         Dim fieldsChannel() As String
         Dim nPort As Integer = 0
 
@@ -569,7 +569,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function GetSpesianchannelPort(ByVal sServer As String, ByVal sCard As String, ByVal bZeroChannel As Boolean, ByVal bE2 As Boolean) As String
         Dim stagstruct As String = m_THWConnection.CardInfo(sCard)
-        Dim fields() As String = stagstruct.Replace(Chr(10), "").Split(Chr(13))
+        Dim fields() As String = stagstruct.Replace(ControlChars.Lf, "").Split(ControlChars.Cr)
         Dim fieldsChannel() As String
 
         If fields.Length > 20 Then

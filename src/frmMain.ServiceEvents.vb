@@ -594,7 +594,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub IncTestCardError(ByVal sServer As String, ByVal sCard As String, ByVal schannel As String, ByVal sInfo As String)
-        Dim str As String = HardwareTestForm.m_sChannelId
         Try
             ' Errors are only shown while the incremental test box is checked. Reading
             ' HardwareTestForm creates a new form if the old one was disposed.

@@ -32,7 +32,7 @@ Partial Public Class frmMain
                             Return
                         End If
                         'show dc.
-                        m_channels(nPort.ToString()).m_DCType = 2
+                        m_channels(nPort.ToString()).m_DCType = clsDCMgr.enmDCType.mul16
                         m_channels(nPort.ToString()).m_bShowDC = True
                     End If
                     DCForm.Show()
@@ -144,7 +144,6 @@ Partial Public Class frmMain
         ' The Try wraps the whole loop, so an exception on one channel stops the loop and
         ' leaves the later channels shown.
         Try
-            Dim al As New ArrayList()
             Dim i As Integer = 0
             For i = 0 To m_channels.Count - 1
                 If Not m_channels(i).m_bFixed Then
@@ -586,7 +585,6 @@ Partial Public Class frmMain
             Dim vals As String = Me.m_THWConnection.CardsList.Replace(vbLf, "")
             pbTV.Value = 1
             Dim s() As String = vals.Split(ControlChars.Cr)
-            Dim sss As TreeNode = Tv.Nodes(0)
             Dim serverx As TreeNode = Tv.Nodes(0).Nodes(0)
             Dim ss() As String = Nothing
             pbTV.Maximum = s.Length

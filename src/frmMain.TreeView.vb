@@ -667,11 +667,10 @@ Partial Public Class frmMain
 #End Region
 
     Private Sub btnSend_Click(sender As System.Object, e As System.EventArgs) Handles btnSendTHW.Click
-        Dim btn As DevComponents.DotNetBar.ButtonX = sender
         ' An empty command box sends nothing.
-        If CType(cmdTHWCommands, ComboBox).Text.Length > 0 Then
+        If cmdTHWCommands.Text.Length > 0 Then
 
-            Me.m_THWConnection.SendCommand(CType(cmdTHWCommands, ComboBox).Text)
+            Me.m_THWConnection.SendCommand(cmdTHWCommands.Text)
         End If
 
     End Sub

@@ -58,8 +58,6 @@ Public Class frmSignal
 
   End Sub
   Private Sub frmSignal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim j As Int32
-    j = Me.Width \ 128 * 128      ''//ensure  h/i *i
 
     m_bitmap = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format32bppRgb)
     m_g = Graphics.FromImage(m_bitmap)

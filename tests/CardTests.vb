@@ -1,4 +1,4 @@
-''' <summary>Jobs 5 and 6: the card tab, the card menu and the card structure form.</summary>
+''' <summary>The card tab, the card menu and the card structure form.</summary>
 <Collection("App")>
 Public Class CardTests
     Private ReadOnly m_main As frmMain = App.Window()

@@ -1,4 +1,4 @@
-''' <summary>Job 7: the channel tab and the channel menu.</summary>
+''' <summary>The channel tab and the channel menu.</summary>
 <Collection("App")>
 Public Class ChannelTests
     Private ReadOnly m_main As frmMain = App.Window()

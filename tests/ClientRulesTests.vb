@@ -1,4 +1,4 @@
-''' <summary>The rules of clsTHWClient the jobs rest on: splitting, answers, events and errors.</summary>
+''' <summary>The rules of clsTHWClient the program rests on: splitting, answers, events and errors.</summary>
 <Collection("App")>
 Public Class ClientRulesTests
     <Fact>

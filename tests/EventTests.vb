@@ -1,4 +1,4 @@
-''' <summary>Job 13: service events in the tree, the event panels and the advanced log tabs.</summary>
+''' <summary>Service events in the tree, the event panels and the advanced log tabs.</summary>
 <Collection("App")>
 Public Class EventTests
     Private ReadOnly m_main As frmMain = App.Window()

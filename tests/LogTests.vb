@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 and 3: the THW log and the typed command.</summary>
+''' <summary>The THW log and the typed command.</summary>
 <Collection("App")>
 Public Class LogTests
     Private Function Line(ByVal text As String) As ListViewItem

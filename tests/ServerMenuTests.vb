@@ -1,4 +1,4 @@
-''' <summary>Job 4: the server node's menu, F5 and expanding the server.</summary>
+''' <summary>The server node's menu, F5 and expanding the server.</summary>
 <Collection("App")>
 Public Class ServerMenuTests
     ''' <summary>Selects the node, opens the tree's menu on it as a right click does, and clicks item.</summary>

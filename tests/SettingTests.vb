@@ -1,4 +1,4 @@
-''' <summary>Jobs 14, 15, 16 and 17: general settings, recorder setting, hardware test and login.</summary>
+''' <summary>General settings, recorder setting, hardware test and login.</summary>
 <Collection("App")>
 Public Class SettingTests
     Private ReadOnly m_main As frmMain = App.Window()

@@ -1,4 +1,4 @@
-''' <summary>Job 1: the start, the register dialog, the connection and the reconnection.</summary>
+''' <summary>The start, the register dialog, the connection and the reconnection.</summary>
 <Collection("App")>
 Public Class StartTests
     <Fact>

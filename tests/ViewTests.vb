@@ -1,4 +1,4 @@
-''' <summary>Jobs 8 to 12: the signal, DC, HDLC and ISDN views and online play.</summary>
+''' <summary>The signal, DC, HDLC and ISDN views and online play.</summary>
 <Collection("App")>
 Public Class ViewTests
     Private ReadOnly m_main As frmMain = App.Window()
