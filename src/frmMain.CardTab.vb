@@ -181,7 +181,7 @@ Partial Public Class frmMain
         If sPort = Nothing OrElse sPort.Length = 0 Then
             ' The port is looked up when the node has none. The last argument is True when the
             ' node text contains no "0".
-            sPort = GetSpesianchannelPort(sServer, sCard, True, Not node.Text.Contains("0"))
+            sPort = GetSpecialChannelPort(sServer, sCard, True, Not node.Text.Contains("0"))
         End If
         Dim val As Integer = 0
         Dim val0 As Integer = 0
@@ -535,7 +535,7 @@ Partial Public Class frmMain
             CardStructForm.lblDSPType.Text = ss(1)
             ss = lines(7).Split(EnumMdl.DpCommand.COLON)
             CardStructForm.lblIoModes.Text = ss(1)
-            ss = lines(8).Split(EnumMdl.DpCommand.COLON)
+            ss = lines(DATACHANNELCOUNTLOC).Split(EnumMdl.DpCommand.COLON)
             CardStructForm.lblDataChannelCount.Text = ss(1)
             ss = lines(9).Split(EnumMdl.DpCommand.COLON)
             CardStructForm.lblE11Type.Text = ss(1)
@@ -557,7 +557,7 @@ Partial Public Class frmMain
 
             ' Numeric pieces are labelled with their index in the split. For example "-3-5" splits
             ' into "", "3", "5" and shows "1) 3  2) 5".
-            ss = lines(16).Split(EnumMdl.DpCommand.MINUS)
+            ss = lines(CHANNELSIGNALPORTSLOC).Split(EnumMdl.DpCommand.MINUS)
             CardStructForm.lblPortsD.Text = ""
             For i As Integer = 0 To ss.Length() - 1
                 If IsNumeric(ss(i)) = True Then
@@ -568,7 +568,7 @@ Partial Public Class frmMain
                 End If
             Next
 
-            ss = lines(19).Split(EnumMdl.DpCommand.MINUS)
+            ss = lines(CHANNEL0PORTSLOC).Split(EnumMdl.DpCommand.MINUS)
             CardStructForm.lblportsSp0.Text = ""
             ' Starts at 1 so the text before the first MINUS is skipped. For example "SP0-1-16"
             ' shows "1 - 16".
@@ -580,7 +580,7 @@ Partial Public Class frmMain
                     CardStructForm.lblportsSp0.Text &= ss(i)
                 End If
             Next
-            ss = lines(20).Split(EnumMdl.DpCommand.MINUS)
+            ss = lines(CHANNEL16PORTSLOC).Split(EnumMdl.DpCommand.MINUS)
             CardStructForm.lblportsSp16.Text = ""
             For i As Integer = 1 To ss.Length() - 1
                 If IsNumeric(ss(i)) Then

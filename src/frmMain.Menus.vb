@@ -37,7 +37,7 @@ Partial Public Class frmMain
                 fields = sStructFields(7).Split(":")
                 CardStructForm.lblIoModes.Text = fields(1)
                 ' Data Channel Count: 2
-                fields = sStructFields(8).Split(":")
+                fields = sStructFields(DATACHANNELCOUNTLOC).Split(":")
                 CardStructForm.lblDataChannelCount.Text = fields(1)
                 ' E11 Type: LIU - ST72374BJ
                 fields = sStructFields(9).Split(":")
@@ -58,7 +58,7 @@ Partial Public Class frmMain
                     End If
                 Next
                 ' Ports:     9-1-11-3-13
-                fields = sStructFields(16).Split("-")
+                fields = sStructFields(CHANNELSIGNALPORTSLOC).Split("-")
                 CardStructForm.lblPortsD.Text = ""
                 For Idx As Integer = 0 To fields.Length - 1
                     If IsNumeric(fields(Idx)) Then
@@ -67,7 +67,7 @@ Partial Public Class frmMain
                     End If
                 Next
                 ' Channel Special:     1151-10-12-2
-                fields = sStructFields(19).Split("-")
+                fields = sStructFields(CHANNEL0PORTSLOC).Split("-")
                 CardStructForm.lblportsSp0.Text = ""
                 ' Starting at 1 skips piece 0, which carries the row label.
                 For Idx As Integer = 1 To fields.Length - 1
@@ -77,7 +77,7 @@ Partial Public Class frmMain
                     End If
                 Next
                 ' Channel Special16:   1151-10-12-2
-                fields = sStructFields(20).Split("-")
+                fields = sStructFields(CHANNEL16PORTSLOC).Split("-")
                 CardStructForm.lblportsSp16.Text = ""
                 For Idx As Integer = 1 To fields.Length - 1
                     If IsNumeric(fields(Idx)) Then
@@ -464,8 +464,8 @@ Partial Public Class frmMain
         Dim fieldsChannel() As String
         Dim nPort As Integer = 0
 
-        If fields.Length > 16 Then
-            fieldsChannel = fields(16).Split("-")
+        If fields.Length > CHANNELSIGNALPORTSLOC Then
+            fieldsChannel = fields(CHANNELSIGNALPORTSLOC).Split("-")
             ' Index nChannel + 1 skips piece 0, which carries the label. With "Ports:
             ' 9-1-11-3-13", channel 0 gives "1". Out of range or non-numeric gives "".
             If fieldsChannel.Length > nChannel + 1 Then
@@ -487,15 +487,15 @@ Partial Public Class frmMain
         ' Sp16 types share row 24. An unknown type, missing row or unparsable value gives 0.
         Select Case chtype
             Case EnumMdl.enmChannelType.ChannelData
-                nRow = 8
+                nRow = DATACHANNELCOUNTLOC
             Case EnumMdl.enmChannelType.Channel0SpZero
-                nRow = 19 + 4
+                nRow = SPZEROCHANNELCOUNTLOC
             Case EnumMdl.enmChannelType.Channel0Sp16
-                nRow = 20 + 4
+                nRow = SP16CHANNELCOUNTLOC
             Case EnumMdl.enmChannelType.Channel1Sp16
-                nRow = 20 + 4
+                nRow = SP16CHANNELCOUNTLOC
             Case EnumMdl.enmChannelType.Channel1SpZero
-                nRow = 19 + 4
+                nRow = SPZEROCHANNELCOUNTLOC
             Case Else
                 Return 0
         End Select
@@ -513,23 +513,20 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Any failure, including an nCount past the end, returns "".
     ''' </summary>
-    Private Function GetSpesianchannelPort(ByVal CardStruct As String, ByVal bZeroChannel As Boolean, ByVal nCount As Integer) As String
+    Private Function GetSpecialChannelPort(ByVal CardStruct As String, ByVal bZeroChannel As Boolean, ByVal nCount As Integer) As String
         Try
             CardStruct = CardStruct.Replace(ControlChars.Lf, "")
             Dim fields() As String = CardStruct.Split(ControlChars.Cr)
             Dim fieldsChannel() As String
-            If fields.Length > 20 Then
+            If fields.Length > CHANNEL16PORTSLOC Then
                 If bZeroChannel Then
                     ' With label and spaces removed, "1151-10-12-2" splits so that nCount 0 gives
                     ' "10". Piece 0 is always skipped.
-                    fieldsChannel = fields(19).Replace("Channel Special0:", "").Replace(" ", "").Split("-")
-                    fields(19) = fieldsChannel(nCount + 1)
-
-                    Return fields(19)
+                    fieldsChannel = fields(CHANNEL0PORTSLOC).Replace("Channel Special0:", "").Replace(" ", "").Split("-")
+                    Return fieldsChannel(nCount + 1)
                 Else
-                    fieldsChannel = fields(20).Replace("Channel Special16:", "").Replace(" ", "").Split("-")
-                    fields(20) = fieldsChannel(nCount + 1)
-                    Return fields(20)
+                    fieldsChannel = fields(CHANNEL16PORTSLOC).Replace("Channel Special16:", "").Replace(" ", "").Split("-")
+                    Return fieldsChannel(nCount + 1)
                 End If
             Else
                 Return ""
@@ -551,8 +548,8 @@ Partial Public Class frmMain
 
         Dim nChannel As Integer = Integer.Parse(sChannel)
 
-        If fields.Length > 16 Then
-            fieldsChannel = fields(16).Split("-")
+        If fields.Length > CHANNELSIGNALPORTSLOC Then
+            fieldsChannel = fields(CHANNELSIGNALPORTSLOC).Split("-")
             If fieldsChannel.Length > nChannel Then
                 If Integer.TryParse(fieldsChannel(nChannel), nPort) Then
                     Return nPort.ToString
@@ -567,33 +564,26 @@ Partial Public Class frmMain
     ''' Piece 1 is returned for the first E1 and piece 2 for the second. With "1151-10-12-2" that is
     ''' "10" or "12". A short row throws out of this function.
     ''' </summary>
-    Private Function GetSpesianchannelPort(ByVal sServer As String, ByVal sCard As String, ByVal bZeroChannel As Boolean, ByVal bE2 As Boolean) As String
+    Private Function GetSpecialChannelPort(ByVal sServer As String, ByVal sCard As String, ByVal bZeroChannel As Boolean, ByVal bE2 As Boolean) As String
         Dim stagstruct As String = m_THWConnection.CardInfo(sCard)
         Dim fields() As String = stagstruct.Replace(ControlChars.Lf, "").Split(ControlChars.Cr)
         Dim fieldsChannel() As String
 
-        If fields.Length > 20 Then
+        If fields.Length > CHANNEL16PORTSLOC Then
             If bZeroChannel Then
-                fieldsChannel = fields(19).Replace("Channel Special0:", "").Replace(" ", "").Split("-")
+                fieldsChannel = fields(CHANNEL0PORTSLOC).Replace("Channel Special0:", "").Replace(" ", "").Split("-")
                 If Not bE2 Then
-                    fields(19) = fieldsChannel(1)
-
+                    Return fieldsChannel(1)
                 Else
-                    fields(19) = fieldsChannel(2)
-
+                    Return fieldsChannel(2)
                 End If
-
-                Return fields(19)
             Else
-                fieldsChannel = fields(20).Replace("Channel Special16:", "").Replace(" ", "").Split("-")
+                fieldsChannel = fields(CHANNEL16PORTSLOC).Replace("Channel Special16:", "").Replace(" ", "").Split("-")
                 If Not bE2 Then
-                    fields(20) = fieldsChannel(1)
-
+                    Return fieldsChannel(1)
                 Else
-                    fields(20) = fieldsChannel(2)
-
+                    Return fieldsChannel(2)
                 End If
-                Return fields(20)
             End If
         Else
             Return ""

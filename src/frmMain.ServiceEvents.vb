@@ -238,7 +238,6 @@ Partial Public Class frmMain
         card.ImageKey = CARDONLINE
         card.SelectedImageKey = CARDONLINE
         Dim count As Integer = 0
-        count = 0
         ' The card key is the node text without spaces and "Card", e.g. "Card 3" becomes "3".
         Dim info As String = m_THWConnection.CardInfo(sCard.Replace(" ", "").Replace("Card", ""))
         card.Tag = info
@@ -246,7 +245,7 @@ Partial Public Class frmMain
         ' first and second colon, e.g. "x:30" gives 30. CR is dropped so CRLF and LF text split
         ' alike. A non-numeric count shows a message and leaves the card marked online with its
         ' channels unchanged.
-        If Not Integer.TryParse(info.Replace(vbCr, "").Split(vbLf)(8).Split(":")(1), count) Then
+        If Not Integer.TryParse(info.Replace(vbCr, "").Split(vbLf)(DATACHANNELCOUNTLOC).Split(":")(1), count) Then
             MsgBox("not enouph parameter")
             Exit Sub
         End If

@@ -15,14 +15,14 @@ Partial Public Class frmMain
                     Dim sCard As String = Tv.SelectedNode.Parent.Text.Replace("Card", "").Replace(" ", "")
                     Dim vals() As String = m_THWConnection(sCard).Replace(vbLf, "").Split(ControlChars.Cr)
                     ' A short reply, such as "No Answer.", has no port row to read.
-                    If vals.Length < 21 Then Return
-                    vals(20) = vals(20).Replace("Channel Special16:", "").Replace(" ", "").Replace("-", "")
+                    If vals.Length <= CHANNEL16PORTSLOC Then Return
+                    vals(CHANNEL16PORTSLOC) = vals(CHANNEL16PORTSLOC).Replace("Channel Special16:", "").Replace(" ", "").Replace("-", "")
                     ' Passing bOnlyDC True with bShow False only registers the 16 channel for
                     ' the data-channel view. Its signal display is left as it was.
-                    ShowSp16Signal(Tv.SelectedNode, False, False, True, vals(20))
+                    ShowSp16Signal(Tv.SelectedNode, False, False, True, vals(CHANNEL16PORTSLOC))
                     Dim nPort As Integer = 0
-                    If Integer.TryParse(vals(20), nPort) Then
-                        Dim sDcch As String = vals(8).Replace("DataChannel Count:", "").Replace(" ", "")
+                    If Integer.TryParse(vals(CHANNEL16PORTSLOC), nPort) Then
+                        Dim sDcch As String = vals(DATACHANNELCOUNTLOC).Replace("DataChannel Count:", "").Replace(" ", "")
                         ' TryParse writes straight into m_nch and sets it to 0 when the count
                         ' is not a number. The client for nPort must already exist, and the
                         ' ShowSp16Signal call above adds it when the same port string parses.
@@ -52,7 +52,7 @@ Partial Public Class frmMain
             If sPort Is Nothing OrElse sPort.Length = 0 Then
                 ' The last argument is True only when the node text has no "0". "Channel1-16"
                 ' passes True and "Channel0-16" passes False.
-                sPort = GetSpesianchannelPort(sServer, sCard, False, Not node.Text.Contains("0"))
+                sPort = GetSpecialChannelPort(sServer, sCard, False, Not node.Text.Contains("0"))
             End If
             Dim nPort As Integer = 0
 
@@ -431,7 +431,7 @@ Partial Public Class frmMain
             sIP = GetDataChannelport(vals, i)
             ' The channel number stored is 1-based, (i + 1), while the node index is i.
             ' SAVESTATE below uses the same 1-based number.
-            Dim n As New clsChannelInfo(sIP, Nothing, False, False, Nothing, 0, sCardName, (i + 1).ToString(), sServer)
+            Dim n As New clsChannelInfo(sIP, Nothing, False, False, Nothing, enmChannelType.ChannelData, sCardName, (i + 1).ToString(), sServer)
             ' Restores the check and state image from an existing shown client, so a refresh
             ' keeps the channels that were on display.
             If m_channels.Contains(sIP) AndAlso m_channels(sIP).m_bShow Then
@@ -453,7 +453,7 @@ Partial Public Class frmMain
         For i As Integer = 0 To nsp16 - 1
             ch = "Channel" & i.ToString() & "-Zero"
             Server.Nodes(nCardIndex).Nodes.Add(ch, ch, CHANNELZEROONLINE, CHANNELZEROONLINE)
-            sIP = GetSpesianchannelPort(vals, True, i)
+            sIP = GetSpecialChannelPort(vals, True, i)
             zero = Server.Nodes(nCardIndex).Nodes(Server.Nodes(nCardIndex).Nodes.Count - 1)
             Dim nz As New clsChannelInfo(sIP, Nothing, False, False, Nothing,
                 IIf(i = 0, enmChannelType.Channel0SpZero, enmChannelType.Channel1SpZero), sCardName, ch, sServer)
@@ -468,7 +468,7 @@ Partial Public Class frmMain
             ch = "Channel" & i.ToString() & "-16"
             Server.Nodes(nCardIndex).Nodes.Add(ch, ch, CHANNEL16ONLINE, CHANNEL16ONLINE)
             zero = Server.Nodes(nCardIndex).Nodes(Server.Nodes(nCardIndex).Nodes.Count - 1)
-            sIP = GetSpesianchannelPort(vals, False, i)
+            sIP = GetSpecialChannelPort(vals, False, i)
             Dim n16 As New clsChannelInfo(sIP, Nothing, False, False, Nothing, IIf(i = 0, enmChannelType.Channel0Sp16, enmChannelType.Channel1Sp16),
                 sCardName, ch, sServer)
             zero.StateImageIndex = 1
