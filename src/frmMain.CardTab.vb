@@ -1,7 +1,6 @@
 Imports WelroNor.EnumMdl
 Imports System.IO
 Imports WelroNor.clsAdvancedLogManager
-Imports WelroNor.clsAdvancedLogInfo
 Imports System.Collections.ObjectModel
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

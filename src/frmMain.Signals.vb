@@ -1,7 +1,6 @@
 Imports System.ComponentModel
 Imports DevComponents.DotNetBar.Controls
 Imports DirectXWrapper
-Imports THW
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
