@@ -108,7 +108,6 @@ Public Class clsChannelClient
         Dim bWaitR As Boolean = False
         Dim i As Integer
         Dim db(2049) As Byte
-        Dim m As Integer = 2048 - m_Count
 
         While True
             Try
@@ -128,7 +127,6 @@ Public Class clsChannelClient
                         ' before index 2047.
                         If 2047 - m_Count < 2 Then
                             m_Count = 0
-                            m = 2047 - m_Count
                         End If
 
                         Try

@@ -7,9 +7,7 @@ Public Class clsDebugInfo
     ''' </summary>
     Public Shared Function GetGregorianDebugDate() As Date
         Dim result As New Date(2000, 1, 1)
-        Dim lversion As Object = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.Build
-        result = result.AddDays(lversion)
-        Return result
+        Return result.AddDays(System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.Build)
     End Function
     Public Shared Function GetPersianDebugDate_Int() As Integer
         Dim GregDate As Date = GetGregorianDebugDate()

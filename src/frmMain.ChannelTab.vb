@@ -198,7 +198,7 @@ Partial Public Class frmMain
         Try
             Dim SelNode As TreeNode = CType(tbChannel.Tag, TreeNode)
             Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
-            Dim sChan = CType(SelNode.Tag, clsChannelInfo).m_sChannel
+            Dim sChan = Cinfo.m_sChannel
             ' These channel names are sent as numeric codes. Any other name is sent unchanged.
             Select Case sChan
                 Case "Channel2-16" : sChan = "16003"
@@ -210,7 +210,7 @@ Partial Public Class frmMain
             End Select
             If btnChannelSaveState.Checked Then
                 Try
-                    Dim sCard As String = (CType(SelNode.Tag, clsChannelInfo).m_sCard)
+                    Dim sCard As String = Cinfo.m_sCard
                     m_THWConnection.SendCommand("STOPSAVE(" + sCard + "," + sChan + ")")
                 Catch ex As Exception
 
@@ -222,7 +222,7 @@ Partial Public Class frmMain
                 btnChannelSaveState.Checked = True
                 btnChannelSaveState.Text = "Stop save"
                 Try
-                    Dim sCard As String = (CType(SelNode.Tag, clsChannelInfo).m_sCard)
+                    Dim sCard As String = Cinfo.m_sCard
                     m_THWConnection.SendCommand("STARTSAVE(" + sCard + "," + sChan + ")")
                 Catch ex As Exception
 
@@ -545,8 +545,8 @@ Partial Public Class frmMain
     Private Sub chkDefHox_Click(sender As Object, e As EventArgs) Handles chkDefHox.Click, chkHook.Click, ckHox.Click, chkConditional.Click, chkNone.Click
         Dim SelNode As TreeNode = CType(tbChannel.Tag, TreeNode)
         Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
-        Dim sChan As String = CType(SelNode.Tag, clsChannelInfo).m_sChannel
-        Dim sCard As String = (CType(SelNode.Tag, clsChannelInfo).m_sCard)
+        Dim sChan As String = Cinfo.m_sChannel
+        Dim sCard As String = Cinfo.m_sCard
 
         If chkDefHox.Checked Then
             m_THWConnection.SendCommand("SAVEMODE(" & sCard & "," & sChan & ",DEFHOX)!")
@@ -568,8 +568,8 @@ Partial Public Class frmMain
     Private Sub btnSaveMode_PopupShowing(sender As Object, e As EventArgs) Handles btnSaveMode.PopupShowing
         Dim SelNode As TreeNode = CType(tbChannel.Tag, TreeNode)
         Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
-        Dim sChan As String = CType(SelNode.Tag, clsChannelInfo).m_sChannel
-        Dim sCard As String = (CType(SelNode.Tag, clsChannelInfo).m_sCard)
+        Dim sChan As String = Cinfo.m_sChannel
+        Dim sCard As String = Cinfo.m_sCard
         Dim sLastArr() As String = m_THWConnection.OnlineInfo(sCard, sChan).Replace(vbLf, "").Split(CChar(ControlChars.Cr))
         Dim str As String
         chkDefHox.Checked = False
@@ -615,8 +615,8 @@ Partial Public Class frmMain
         Try
             Dim SelNode As TreeNode = CType(tbChannel.Tag, TreeNode)
             Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
-            Dim sChan As String = CType(SelNode.Tag, clsChannelInfo).m_sChannel
-            Dim sCard As String = (CType(SelNode.Tag, clsChannelInfo).m_sCard)
+            Dim sChan As String = Cinfo.m_sChannel
+            Dim sCard As String = Cinfo.m_sCard
             Dim str As String
             str = CStr(sender.text)
             str = str.Replace("%", "")

@@ -3,8 +3,6 @@ Imports System.ServiceProcess
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub btnVoxSensivity_PopupShowing(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnVoxSensivity.PopupShowing
         ' tbChannel.Tag holds the selected tree node, whose Tag is the channel's clsChannelInfo.
         Dim SelectedNode As TreeNode = CType(Me.tbChannel.Tag, TreeNode)
@@ -16,8 +14,8 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
         Try
-            sChannel = CType(SelectedNode.Tag, clsChannelInfo).m_sChannel
-            sCard = CType(SelectedNode.Tag, clsChannelInfo).m_sCard
+            sChannel = chInfo.m_sChannel
+            sCard = chInfo.m_sCard
             Dim strOnlineInfo As String
             strOnlineInfo = m_THWConnection.OnlineInfo(sCard, sChannel).Replace(vbLf, "")
             Dim arrInfo() As String = strOnlineInfo.Split(vbCr)
@@ -53,8 +51,8 @@ Partial Public Class frmMain
             Try
                 Dim SelectedNode As TreeNode = CType(Me.tbChannel.Tag, TreeNode)
                 Dim chInfo As clsChannelInfo = CType(SelectedNode.Tag, clsChannelInfo)
-                Dim sChannel As String = CType(SelectedNode.Tag, clsChannelInfo).m_sChannel
-                Dim sCard As String = CType(SelectedNode.Tag, clsChannelInfo).m_sCard
+                Dim sChannel As String = chInfo.m_sChannel
+                Dim sCard As String = chInfo.m_sCard
                 Dim strVoxSensivity As String
                 strVoxSensivity = txtVoxSensivity.TextBox.Text
                 strVoxSensivity = strVoxSensivity.Replace("%", "")
@@ -141,8 +139,8 @@ Partial Public Class frmMain
     Private Sub btnUserDTMF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUserDTMF.Click
         Dim SelectedNode As TreeNode = CType(Me.tbChannel.Tag, TreeNode)
         Dim chInfo As clsChannelInfo = CType(SelectedNode.Tag, clsChannelInfo)
-        Dim sChannel As String = CType(SelectedNode.Tag, clsChannelInfo).m_sChannel
-        Dim sCard As String = CType(SelectedNode.Tag, clsChannelInfo).m_sCard
+        Dim sChannel As String = chInfo.m_sChannel
+        Dim sCard As String = chInfo.m_sCard
         If Me.txtUserDTMF.Text.Length > 0 Then
             ' Commands take the form NAME(card,channel,value)! and the DTMF text is sent exactly
             ' as typed.
@@ -156,8 +154,8 @@ Partial Public Class frmMain
     Private Sub chkDisWatcher_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDisWatcher.Click
         Dim SelectedNode As TreeNode = CType(Me.tbChannel.Tag, TreeNode)
         Dim chInfo As clsChannelInfo = CType(SelectedNode.Tag, clsChannelInfo)
-        Dim sChannel As String = CType(SelectedNode.Tag, clsChannelInfo).m_sChannel
-        Dim sCard As String = CType(SelectedNode.Tag, clsChannelInfo).m_sCard
+        Dim sChannel As String = chInfo.m_sChannel
+        Dim sCard As String = chInfo.m_sCard
         m_THWConnection.SendCommand("DISWATCHER" & "(" & sCard & "," & sChannel & "," & IIf(Me.chkDisWatcher.Checked, "1", "0") + ")!")
     End Sub
 
