@@ -475,7 +475,7 @@ Partial Public Class frmMain
             Dim ConnectionName As String = Tv.SelectedNode.Parent.Text.Replace(" ", "")
             Dim arr() As String
             arr = m_THWConnection(Tv.SelectedNode.Text.Replace(" ", "").Replace("Card", "").Replace(vbCr, "").Replace(vbLf, "")).Split(ControlChars.Cr)
-            arr = arr(25).Split(CChar(":"))
+            arr = arr(25).Split(EnumMdl.DpCommand.COLON)
             ViewHDLCForm.InitHDLC(CInt(arr(1)), p_logmgr, ConnectionName)
             ViewHDLCForm.Show()
         Catch ex As Exception
@@ -570,7 +570,7 @@ Partial Public Class frmMain
         Dim Cinfo As clsChannelInfo = CType(SelNode.Tag, clsChannelInfo)
         Dim sChan As String = Cinfo.m_sChannel
         Dim sCard As String = Cinfo.m_sCard
-        Dim sLastArr() As String = m_THWConnection.OnlineInfo(sCard, sChan).Replace(vbLf, "").Split(CChar(ControlChars.Cr))
+        Dim sLastArr() As String = m_THWConnection.OnlineInfo(sCard, sChan).Replace(vbLf, "").Split(ControlChars.Cr)
         Dim str As String
         chkDefHox.Checked = False
         chkHook.Checked = False
@@ -578,7 +578,7 @@ Partial Public Class frmMain
         chkConditional.Checked = False
         chkNone.Checked = False
         If sLastArr.Length > 8 Then
-            str = sLastArr(8).Split(CChar(":"))(1)
+            str = sLastArr(8).Split(EnumMdl.DpCommand.COLON)(1)
             str = str.Replace(" ", "")
             Select Case str
                 Case "DEFHOX" : chkDefHox.Checked = True
