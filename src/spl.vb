@@ -14,10 +14,10 @@ Partial Public NotInheritable Class spl
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Each 20 ms tick, p2 grows 10 px until it reaches the form height, then p3 widens 20 px
-        ' per tick.
+        ' per tick until it reaches the form width.
         If p2.Height < Me.Height Then
             p2.Height += 10
-        Else
+        ElseIf p3.Width < Me.Width Then
             p3.Width += 20
         End If
 

@@ -4,13 +4,15 @@ Public Class ClientRulesTests
     <Fact>
     Public Sub MessageCutAcrossTwoReadsIsLoggedOnceWhole()
         Dim main As frmMain = App.Window()
+        ' The service answers in order, so once TIME is answered no earlier message is still on its way.
+        Assert.StartsWith("TIME: ", main.m_THWConnection.Time)
         Run(Sub() main.btnClearTHW.PerformClick())
         main.m_THWConnection.GiveMsg("first half")
         Thread.Sleep(300)
-        Assert.Empty(App.LogLines())
+        Assert.DoesNotContain(App.LogLines(), Function(l) l.Contains("half"))
         main.m_THWConnection.GiveMsg(" and second half.")
-        WaitFor(Function() App.LogLines().Length = 1)
-        Assert.Equal("localhost: first half and second half", App.LogLines()(0))
+        WaitFor(Function() App.LogLines().Any(Function(l) l.Contains("half")))
+        Assert.Equal({"localhost: first half and second half"}, App.LogLines().Where(Function(l) l.Contains("half")))
     End Sub
 
     <Fact>

@@ -15,6 +15,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub SplashLeftShownKeepsItsBarsWithinTheForm()
+        App.Window()
+        Dim splash As spl = UI(Function() New spl())
+        Run(Sub() splash.Show())
+        Thread.Sleep(3000)
+        Try
+            Assert.InRange(UI(Function() splash.p3.Width), 1, UI(Function() splash.Width) + 19)
+        Finally
+            Run(Sub() splash.Close())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ReconnectsAfterTheServiceGoesAway()
         Dim main As frmMain = App.Window()
         Dim states As New List(Of enmConnectionState)
